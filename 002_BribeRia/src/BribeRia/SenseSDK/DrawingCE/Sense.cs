@@ -1,0 +1,574 @@
+using System.Windows.Forms;
+using System.Drawing;
+using System.Resources;
+
+namespace BribeRia.SenseSDK.DrawingCE
+{
+    /// <summary>
+    /// Custom drawing and layered window library.
+    /// </summary>
+    public sealed class Sense
+    {
+        #region Fonts
+        /// <summary>
+        /// Sense font helper functions.
+        /// </summary>
+        public sealed class SenseFont
+        {
+            /// <summary>
+            /// SenseFont keeps no instance state. Every helper below is static and draws onto the
+            /// Graphics the caller passes, so an instance adds nothing those calls need. The
+            /// Rectangle arguments are structs passed by value, so a helper cannot move or resize
+            /// the caller's rectangle.
+            /// </summary>
+            public SenseFont()
+            {
+            }
+
+            /// <summary>
+            /// Draw the specified text using control specific sizes and colors.
+            /// </summary>
+            /// <param name="g"></param>
+            /// <param name="Text"></param>
+            /// <param name="TextRectangle"></param>
+            /// <param name="IsFocused"></param>
+            public static void DrawControlText(Graphics g, string Text, Rectangle TextRectangle,
+                bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draw the specified text using Label sizes and colors.
+            /// </summary>
+            /// <param name="g"></param>
+            /// <param name="Text"></param>
+            /// <param name="TextRectangle"></param>
+            /// <param name="HorizontalAlignment"></param>
+            /// <param name="IsMultiLine">Specifies if the string contains multiple lines. Text will be drawn differently
+            /// if the text occupies uses multiple lines.</param>
+            public static void DrawLabelControlText(Graphics g, string Text, Rectangle TextRectangle,
+                HorizontalAlignment HorizontalAlignment, bool IsMultiLine)
+            {
+            }
+
+            /// <summary>
+            /// Draws the header control's text.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="TextRectangle">Text rectangle.</param>
+            /// <param name="Text">Text to draw.</param>
+            public static void DrawMessageBoxCaptionText(Graphics g, string Text, Rectangle TextRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws the header control's text.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="TextRectangle">Text rectangle.</param>
+            /// <param name="Text">Text to draw.</param>
+            public static void DrawHeaderControlText(Graphics g, string Text, Rectangle TextRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws a divider panel item's text.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">Text to draw.</param>
+            /// <param name="TextRectangle">Text rectangle.</param>
+            public static void DrawPanelDividerText(Graphics g, string Text, Rectangle TextRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws a panel item's text.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">Text to draw.</param>
+            /// <param name="TextRectangle">Text rectangle.</param>
+            /// <param name="Disabled">Indicates whehter the text should be drawn in a disabled fashion.</param>
+            public static void DrawPanelNumericText(Graphics g, string Text, Rectangle TextRectangle,
+                bool Disabled)
+            {
+            }
+
+            /// <summary>
+            /// Draws a panel item's primary text.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">Text to draw.</param>
+            /// <param name="TextRectangle">Text rectangle.</param>
+            /// <param name="ItemHeight">Height of item.</param>
+            /// <param name="ItemWidth">Width of item.</param>
+            /// <param name="ThumbnailVisible">Indicates whether the thumbnail is visible</param>
+            /// <param name="PairedStatus">Indicates whether the item is paired to a button/status control.</param>
+            /// <param name="Disabled">Indicates whether the item is disabled.</param>
+            public static void DrawPanelPrimaryText(Graphics g, string Text, Rectangle TextRectangle,
+                int ItemHeight, int ItemWidth, bool ThumbnailVisible, bool PairedStatus, bool Disabled)
+            {
+            }
+
+            /// <summary>
+            /// Draws a panel item's secondary text.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">Text to draw.</param>
+            /// <param name="TextRectangle">Text rectangle.</param>
+            /// <param name="ItemHeight">Height of item.</param>
+            /// <param name="ItemWidth">Width of item.</param>
+            /// <param name="ThumbnailVisible">Indicates whether the thumbnail is visible</param>
+            /// <param name="PairedStatus">Indicates whether the item is paired to a button/status control.</param>
+            /// <param name="Disabled">Indicates whether the item is disabled.</param>
+            public static void DrawPanelSecondaryText(Graphics g, string Text, Rectangle TextRectangle,
+                int ItemHeight, int ItemWidth, bool ThumbnailVisible, bool PairedStatus, bool Disabled)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the Numeric control.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">String to draw.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            /// <param name="IsFocused">Whether the control is focused.</param>
+            public static void DrawNumericControlText(Graphics g, string Text, Rectangle TextRectangle,
+                    bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the Numeric control.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">String to draw.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            /// <param name="IsFocused">Whether the control is focused.</param>
+            public static void DrawNumericFSControlText(Graphics g, string Text, Rectangle TextRectangle,
+                    bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the OnOff control during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            /// <param name="IsFocused">Whether the control is focused.</param>
+            public static void DrawOnOffControlDesignerText(Graphics g, Rectangle TextRectangle, bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the OnOff control.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            /// <param name="IsFocused">Whether the control is focused.</param>
+            public static void DrawOnOffControlText(Graphics g, Rectangle TextRectangle, bool IsFocused, bool selected)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the OnOff panel control.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            /// <param name="IsFocused">Whether the control is focused.</param>
+            public static void DrawOnOffPanelText(Graphics g, Rectangle TextRectangle, bool IsFocused, bool selected)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the Combo panel control label.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">String to draw.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            /// <param name="IsFocused">Whether the control is focused.</param>
+            public static void DrawComboPanelLabelText(Graphics g, string Text, Rectangle TextRectangle,
+                bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the Textbox panel control label.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">String to draw.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            /// <param name="IsFocused">Whether the control is focused.</param>
+            public static void DrawTextboxPanelLabelText(Graphics g, string Text, Rectangle TextRectangle,
+                bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the Button control.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">String to draw.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            /// <param name="IsDown">Whether the button is being pressed down.</param>
+            public static void DrawButtonControlText(Graphics g, string Text, Rectangle TextRectangle,
+                bool IsDown, bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the Combo control.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">String to draw.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            public static void DrawComboControlText(Graphics g, string Text, Rectangle TextRectangle,
+                    bool TextFocused, bool TextDroppedDown)
+            {
+            }
+
+            /// <summary>
+            /// Draws the text inside the Combo's drop-down list.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Text">String to draw.</param>
+            /// <param name="TextRectangle">Area to occupy.</param>
+            public static void DrawComboControlDropdownText(Graphics g, string Text, Rectangle TextRectangle,
+                    bool Disabled)
+            {
+            }
+        }
+        #endregion
+
+        #region Images
+
+        /// <summary>
+        /// Sense image helper functions
+        /// </summary>
+        public sealed class SenseImage
+        {
+            /// <summary>
+            /// SenseImage is static-only like SenseFont. DrawHeaderControlImage and
+            /// DrawPanelDividerImage take a height and a vertical offset, not a rectangle. The
+            /// thumbnail helper comes in two forms: one takes a System.Drawing Image and one takes
+            /// the COM IImage declared in Microsoft.Drawing.
+            /// </summary>
+            public SenseImage()
+            {
+            }
+            /// <summary>
+            /// Draws a transparent image on the specified area.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="Image">Image to draw.</param>
+            /// <param name="ImageRectangle">Area to occupy.</param>
+            public static void DrawTransparentImage(Graphics g, Image Image, Rectangle ImageRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws background image for the header control during design.
+            /// </summary>
+            /// <param name="g">Graphics for drawing.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawHeaderControlDesignerImage(Graphics g, Rectangle ItemRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws background image for the header control.
+            /// </summary>
+            /// <param name="g">Graphics for drawing.</param>
+            /// <param name="ItemHeight">Header height.</param>
+            /// <param name="ItemPosition">Header top offset.</param>
+            public static void DrawHeaderControlImage(Graphics g, int ItemHeight, int ItemPosition)
+            {
+            }
+
+            /// <summary>
+            /// Draws scroll indicator images around the parent panel control.
+            /// </summary>
+            /// <param name="g">Graphics for drawing the arrows.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawScrollIndicator(Graphics g, Rectangle ItemRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws a panel item's item selected image.
+            /// </summary>
+            /// <param name="g">Graphics for drawing.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawPanelItemSelectedImage(Graphics g, Rectangle ItemRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws a panel item's divider image.
+            /// </summary>
+            /// <param name="g">Graphics for drawing.</param>
+            /// <param name="ItemHeight">Item height.</param>
+            /// <param name="ItemPosition">Item position.</param>
+            public static void DrawPanelDividerImage(Graphics g, int ItemHeight, int ItemPosition)
+            {
+            }
+
+            /// <summary>
+            /// Draws a panel item's thumbnail image.
+            /// </summary>
+            /// <param name="g">Graphics for drawing.</param>
+            /// <param name="ImageSource">Thumbnail image object.</param>
+            /// <param name="ImageRectangle">Thumbnail area.</param>
+            public static void DrawPanelThumbnailImage(Graphics g, Image ImageSource, Rectangle ImageRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws a panel item's thumbnail image.
+            /// </summary>
+            /// <param name="g">Graphics for drawing.</param>
+            /// <param name="ImageSource">Thumbnail image object.</param>
+            /// <param name="ImageRectangle">Thumbnail area.</param>
+            public static void DrawPanelThumbnailIImage(Graphics g, Microsoft.Drawing.IImage ImageSource, Rectangle ImageRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws the radio item control's image during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="IsChecked">Whether the item is checked.</param>
+            public static void DrawRadioControlDesignerImage(Graphics g, bool IsChecked, bool ParentRenderer)
+            {
+            }
+
+            /// <summary>
+            /// Draws the checkbox item control's image during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="IsChecked">Whether the item is checked.</param>
+            public static void DrawCheckboxControlDesignerImage(Graphics g, bool IsChecked, bool ParentRenderer)
+            {
+            }
+
+            /// <summary>
+            /// Draws the numeric item control's image during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            /// <param name="IsFocused">Whether the item is focused.</param>
+            public static void DrawNumericControlDesignerImage(Graphics g, Rectangle ItemRectangle,
+                bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws the numeric item control's image during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            /// <param name="IsFocused">Whether the item is focused.</param>
+            public static void DrawNumericFSControlDesignerImage(Graphics g, Rectangle ItemRectangle,
+                bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws the numeric item control's image.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            /// <param name="Expanded">Whether the item is expanded.</param>
+            /// <param name="IsFocused">Whether the item is focused.</param>
+            /// <param name="PairedFocus">Whether the paired panel item has focus.</param>
+            public static void DrawNumericControlImage(Graphics g, Rectangle ItemRectangle,
+                bool Expanded, bool IsFocused, bool PairedFocus)
+            {
+            }
+
+            /// <summary>
+            /// Draws the numeric item control's image.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            /// <param name="Expanded">Whether the item is expanded.</param>
+            /// <param name="IsFocused">Whether the item is focused.</param>
+            /// <param name="PairedFocus">Whether the paired panel item has focus.</param>
+            public static void DrawNumericFSControlImage(Graphics g, Rectangle ItemRectangle,
+                bool Expanded, bool IsFocused, bool PairedFocus)
+            {
+            }
+
+            /// <summary>
+            /// Draws the OnOff item control's image during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            /// <param name="Focused">Whether the item is focused.</param>
+            /// <param name="ParentRenderer">Is rendered by parent control?</param>
+            public static void DrawOnOffControlDesignerImage(Graphics g, Rectangle ItemRectangle,
+                bool Focused, bool ParentRenderer)
+            {
+            }
+
+            /// <summary>
+            /// Draws the OnOff item control's image.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            /// <param name="Focused">Whether the item is focused.</param>
+            /// <param name="ParentRenderer">Is rendered by parent control?</param>
+            /// <param name="Selected">Whether the item is selected.</param>
+            public static void DrawOnOffControlImage(Graphics g, Rectangle ItemRectangle,
+                bool Focused, bool ParentRenderer, bool Selected)
+            {
+            }
+
+            /// <summary>
+            /// Draws the numeric item control's image state.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            /// <param name="Disabled">Whether the item is enabled.</param>
+            /// <param name="ItemFocused">Whether the item has focus.</param>
+            public static void DrawPanelNumericImageState(Graphics g, Rectangle ItemRectangle,
+                bool Disabled, bool ItemFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws a panel item's separator image.
+            /// </summary>
+            /// <param name="g">Graphics for drawing.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawPanelSeparatorImage(Graphics g, Rectangle ItemRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws the button control's image during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawButtonControlDesignerImage(Graphics g, Rectangle ItemRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws the button control's image.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            /// <param name="Pressed">Whether the item is pressed.</param>
+            /// <param name="ParentRenderer">Is rendered by parent control?</param>
+            /// <param name="PairedFocus">Whether the paired panel item has focus.</param>
+            public static void DrawButtonControlImage(Graphics g, Rectangle ItemRectangle,
+                bool Pressed, bool ParentRenderer, bool PairedFocus)
+            {
+            }
+
+            /// <summary>
+            /// Draws the Combo item control's image during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawComboControlDesignerImage(Graphics g, Rectangle ItemRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws the Combo item control's drop-down image.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawDropdownControlImage(Graphics g, Rectangle ItemRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws the Textbox item control's image during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawTextboxControlDesignerImage(Graphics g, Rectangle ItemRectangle)
+            {
+            }
+
+            /// <summary>
+            /// Draws the Trackbar item control's image during design mode.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawTrackbarControlDesignerImage(Graphics g, Rectangle ItemRectangle,
+                bool IsFocused, int Value)
+            {
+            }
+
+            /// <summary>
+            /// Draws the Trackbar item control's base image.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawTrackbarControlImageBase(Graphics g, Rectangle ItemRectangle,
+                bool IsFocused)
+            {
+            }
+
+            /// <summary>
+            /// Draws the Panel Trackbar item control's base image.
+            /// </summary>
+            /// <param name="g">Drawing graphics.</param>
+            /// <param name="ItemRectangle">Item area.</param>
+            public static void DrawPanelTrackbarImageBase(Graphics g, Rectangle ItemRectangle,
+                bool IsFocused)
+            {
+            }
+
+        }
+        #endregion
+
+        #region AboutBox
+        /// <summary>
+        /// Sense functions related to the About Box.
+        /// </summary>
+        public sealed class SenseAboutBox
+        {
+            /// <summary>
+            /// This class declares no members besides this constructor.
+            /// </summary>
+            public SenseAboutBox()
+            {
+            }
+        }
+        #endregion
+
+        #region MessageBox
+        /// <summary>
+        /// Sense functions related to the message box.
+        /// </summary>
+        public sealed class SenseMessageBox
+        {
+            /// <summary>
+            /// This class declares no members besides this constructor.
+            /// </summary>
+            public SenseMessageBox()
+            {
+            }
+        }
+        #endregion
+
+        #region NumericBox
+        /// <summary>
+        /// Sense functions related to the NumericBox.
+        /// </summary>
+        public sealed class SenseNumericBox
+        {
+            /// <summary>
+            /// This class declares no members besides this constructor.
+            /// </summary>
+            public SenseNumericBox()
+            {
+            }
+        }
+        #endregion
+    }
+}

@@ -1,0 +1,103 @@
+using System;
+using System.Windows.Forms;
+using System.Drawing;
+using BribeRia.SenseSDK.DrawingCE;
+using System.ComponentModel;
+using Microsoft.CompactFramework.Design;
+
+namespace BribeRia.SenseSDK
+{
+	/// <summary>
+	/// An On-Off switch that looks like a blackberry button.
+	/// </summary>
+	[DesktopCompatible(true)]
+    [ApplyDeviceDefaults(null, "Size", false)]
+    public class SenseOnOffControl : Control
+    {
+		/// <summary>
+		/// The handler receives the new status as type g, the same type as the Status property.
+		/// </summary>
+		public delegate void StatusEventHandler(object sender, g status);
+		public event StatusEventHandler OnStatusChanged;
+       
+		/// <summary>
+		/// Processes the painting of the control's background.
+		/// </summary>
+		/// <param name="e">PaintEventArgs for painting.</param>
+		protected override void OnPaintBackground(PaintEventArgs e)
+        {
+        }
+
+		/// <summary>
+		/// Processes the painting of the control.
+		/// </summary>
+		/// <param name="e">PaintEventArgs for painting.</param>
+		protected override void OnPaint(PaintEventArgs e)
+        {
+        }
+
+        /// <summary>
+		/// Processes the onresize event.
+		/// </summary>
+		/// <param name="e">EventArgs for on resize.</param>
+		protected override void OnResize(EventArgs e)
+        {
+        }
+
+		/// <summary>
+		/// Processes the mouse down event to indicate that the control is pressed.
+		/// </summary>
+		/// <param name="e">MouseEventArgs for mouse down.</param>
+		protected override void OnMouseDown(MouseEventArgs e)
+        {
+        }
+
+		/// <summary>
+		/// Processes the mouse up event to indicate that the control is unpressed.
+		/// </summary>
+		/// <param name="e">MouseEventArgs for mouse down.</param>
+		protected override void OnMouseUp(MouseEventArgs e)
+        {
+        }
+
+		/// <summary>
+		/// RefreshProperties.All makes the designer re-read every property after Status changes.
+		/// Visible serialization writes the value into the form's designer code.
+		/// </summary>
+		[RefreshProperties(RefreshProperties.All)]
+        [Browsable(true)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]
+        [EditorBrowsable(EditorBrowsableState.Always)]
+        [Category("Appearance")]
+        public g Status { set { } }
+
+		/// <summary>
+		/// Enabled hides Control.Enabled rather than overriding it. A call made through a
+		/// Control-typed reference still reaches the base property.
+		/// </summary>
+		public bool Enabled { set { } }
+
+        #region Disabled properties
+
+		/// <summary>
+		/// These new virtual members only hide the Control members; code holding a Control
+		/// reference still uses the base ones. Browsable(false) takes them off the property grid.
+		/// </summary>
+		[Browsable(false)]
+        public new virtual string Text { set { } }
+
+		[Browsable(false)]
+        public new virtual Color ForeColor { set { } }
+        
+		[Browsable(false)]
+        public new virtual Color BackColor { set { } }
+
+		[Browsable(false)]
+        public new virtual DockStyle Dock { set { } }
+
+		[Browsable(false)]
+        public new virtual Font Font { set { } }
+
+        #endregion
+    }
+}
