@@ -68,6 +68,7 @@ Partial Class frmDirectorySelect
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(240, 294)
         Me.Controls.Add(Me.tvwTree)
+        Me.Menu = Me.mmnMain
         Me.Name = "frmDirectorySelect"
         Me.Text = "frmDirectorySelect"
         Me.ResumeLayout(False)

@@ -27,6 +27,12 @@ Public Class frmDirectorySelect
     ''' </summary>
     Dim allowClose As Boolean = False
 
+    ''' <summary>
+    ''' The node last selected. Under Mono the tree loses its selection once the closed dialog's
+    ''' window is gone, and callers read SelectedPath after ShowDialog.
+    ''' </summary>
+    Dim lastSelected As TreeNode
+
 #End Region
 
 #Region " Events "
@@ -66,6 +72,11 @@ Public Class frmDirectorySelect
         ' Change the image to an open folder
         e.Node.ImageIndex = 1
         e.Node.SelectedImageIndex = 1
+    End Sub
+
+    Private Sub trDirectory_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) _
+    Handles tvwTree.AfterSelect
+        lastSelected = e.Node
     End Sub
 
     Private Sub trDirectory_BeforeExpand(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) _
@@ -117,9 +128,9 @@ Public Class frmDirectorySelect
     Public Property SelectedPath() As String
         Get
             ' If a node is selected
-            If Not tvwTree.SelectedNode Is Nothing Then
+            If Not If(tvwTree.SelectedNode, lastSelected) Is Nothing Then
                 ' Return the whole path of the selected node
-                Return tvwTree.SelectedNode.FullPath.Replace("\\", "\")
+                Return If(tvwTree.SelectedNode, lastSelected).FullPath.Replace("\\", "\")
             Else
                 ' Return nothing
                 Return Nothing

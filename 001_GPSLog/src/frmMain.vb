@@ -39,7 +39,7 @@ Public Class frmMain
         'write file
         Dim localpath As String
         Dim assemblyInfo As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly
-        localpath = IO.Path.GetDirectoryName(assemblyInfo.GetName.CodeBase)
+        localpath = IO.Path.GetDirectoryName(New Uri(assemblyInfo.GetName.CodeBase).LocalPath)
 
         ' The template is read from the application's own folder; if it is missing, ReadFile
         ' returns "" and an empty loc.kml is written.

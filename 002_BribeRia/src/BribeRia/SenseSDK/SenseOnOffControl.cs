@@ -15,9 +15,18 @@ namespace BribeRia.SenseSDK
     public class SenseOnOffControl : Control
     {
 		/// <summary>
-		/// The handler receives the new status as type g, the same type as the Status property.
+		/// The switch's two positions.
 		/// </summary>
-		public delegate void StatusEventHandler(object sender, g status);
+		public enum ItemStatus
+		{
+			ToggleOn,
+			ToggleOff
+		}
+
+		/// <summary>
+		/// The handler receives the new status as type ItemStatus, the same type as the Status property.
+		/// </summary>
+		public delegate void StatusEventHandler(object sender, ItemStatus status);
 		public event StatusEventHandler OnStatusChanged;
        
 		/// <summary>
@@ -69,7 +78,7 @@ namespace BribeRia.SenseSDK
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]
         [EditorBrowsable(EditorBrowsableState.Always)]
         [Category("Appearance")]
-        public g Status { set { } }
+        public ItemStatus Status { set { } }
 
 		/// <summary>
 		/// Enabled hides Control.Enabled rather than overriding it. A call made through a

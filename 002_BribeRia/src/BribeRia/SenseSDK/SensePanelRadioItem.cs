@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.Drawing;
 using System.Windows.Forms;
 using Microsoft.Drawing;
-using SenseListControl;
+using static BribeRia.SenseSDK.SenseListControl;
 
 namespace BribeRia.SenseSDK
 {
@@ -54,9 +54,9 @@ namespace BribeRia.SenseSDK
         public string SecondaryText { set { } }
         public bool ShowSeparator { set { } }
         /// <summary>
-        /// Status uses type f, the same type that StatusEventHandler passes to its subscribers.
+        /// Status uses type ItemStatus, the same type that StatusEventHandler passes to its subscribers.
         /// </summary>
-        public f Status { set { } }
+        public ItemStatus Status { set { } }
         public object Tag { set { } }
         public Image Thumbnail { set => setThumbnail(value); }
         public int Width { set { } }
@@ -102,9 +102,18 @@ namespace BribeRia.SenseSDK
         }
 
         /// <summary>
-        /// The handler receives the item as object together with its new f status.
+        /// Whether the item is the checked one of its group.
         /// </summary>
-        public delegate void StatusEventHandler(object item, f status);
+        public enum ItemStatus
+        {
+            CheckedOn,
+            UncheckedOff
+        }
+
+        /// <summary>
+        /// The handler receives the item as object together with its new ItemStatus status.
+        /// </summary>
+        public delegate void StatusEventHandler(object item, ItemStatus status);
         public event StatusEventHandler OnStatusChanged;
 
         public event RequestActionHandler RequestAction;
