@@ -35,6 +35,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawControlText(Graphics g, string Text, Rectangle TextRectangle,
                 bool IsFocused)
             {
+                SenseHelper.Text(g, Text, TextRectangle, SenseHelper.TextColor(IsFocused, false));
             }
 
             /// <summary>
@@ -49,6 +50,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawLabelControlText(Graphics g, string Text, Rectangle TextRectangle,
                 HorizontalAlignment HorizontalAlignment, bool IsMultiLine)
             {
+                SenseHelper.Text(g, Text, TextRectangle, SenseHelper.Fore, 12, false, HorizontalAlignment, IsMultiLine);
             }
 
             /// <summary>
@@ -59,6 +61,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="Text">Text to draw.</param>
             public static void DrawMessageBoxCaptionText(Graphics g, string Text, Rectangle TextRectangle)
             {
+                SenseHelper.Text(g, Text, TextRectangle, SenseHelper.Fore, 14, true, HorizontalAlignment.Left);
             }
 
             /// <summary>
@@ -135,6 +138,8 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawNumericControlText(Graphics g, string Text, Rectangle TextRectangle,
                     bool IsFocused)
             {
+                SenseHelper.Text(g, Text, TextRectangle, SenseHelper.TextColor(IsFocused, false),
+                    System.Math.Max(8, TextRectangle.Height / 2), true);
             }
 
             /// <summary>
@@ -147,6 +152,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawNumericFSControlText(Graphics g, string Text, Rectangle TextRectangle,
                     bool IsFocused)
             {
+                DrawNumericControlText(g, Text, TextRectangle, IsFocused);
             }
 
             /// <summary>
@@ -157,6 +163,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="IsFocused">Whether the control is focused.</param>
             public static void DrawOnOffControlDesignerText(Graphics g, Rectangle TextRectangle, bool IsFocused)
             {
+                DrawOnOffControlText(g, TextRectangle, IsFocused, false);
             }
 
             /// <summary>
@@ -167,6 +174,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="IsFocused">Whether the control is focused.</param>
             public static void DrawOnOffControlText(Graphics g, Rectangle TextRectangle, bool IsFocused, bool selected)
             {
+                SenseHelper.Text(g, selected ? "ON" : "OFF", TextRectangle, SenseHelper.TextColor(IsFocused, false), 12, true);
             }
 
             /// <summary>
@@ -213,6 +221,9 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawButtonControlText(Graphics g, string Text, Rectangle TextRectangle,
                 bool IsDown, bool IsFocused)
             {
+                if (IsDown)
+                    TextRectangle.Offset(1, 1);
+                DrawControlText(g, Text, TextRectangle, IsFocused);
             }
 
             /// <summary>
@@ -224,6 +235,8 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawComboControlText(Graphics g, string Text, Rectangle TextRectangle,
                     bool TextFocused, bool TextDroppedDown)
             {
+                SenseHelper.Text(g, Text, TextRectangle, SenseHelper.TextColor(TextFocused || TextDroppedDown, false), 12, false,
+                    HorizontalAlignment.Left);
             }
 
             /// <summary>
@@ -235,6 +248,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawComboControlDropdownText(Graphics g, string Text, Rectangle TextRectangle,
                     bool Disabled)
             {
+                SenseHelper.Text(g, Text, TextRectangle, SenseHelper.TextColor(false, Disabled), 12, false, HorizontalAlignment.Left);
             }
         }
         #endregion
@@ -359,6 +373,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawNumericControlDesignerImage(Graphics g, Rectangle ItemRectangle,
                 bool IsFocused)
             {
+                DrawNumericControlImage(g, ItemRectangle, false, IsFocused, false);
             }
 
             /// <summary>
@@ -370,6 +385,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawNumericFSControlDesignerImage(Graphics g, Rectangle ItemRectangle,
                 bool IsFocused)
             {
+                DrawNumericFSControlImage(g, ItemRectangle, false, IsFocused, false);
             }
 
             /// <summary>
@@ -383,6 +399,13 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawNumericControlImage(Graphics g, Rectangle ItemRectangle,
                 bool Expanded, bool IsFocused, bool PairedFocus)
             {
+                SenseHelper.Box(g, ItemRectangle, Expanded ? SenseHelper.Pressed : SenseHelper.Back,
+                    IsFocused || PairedFocus ? SenseHelper.Focus : SenseHelper.Line);
+                int h = ItemRectangle.Height / 4;
+                Rectangle r = new Rectangle(ItemRectangle.X, ItemRectangle.Y + h / 2, ItemRectangle.Width, h / 2);
+                SenseHelper.Arrow(g, r, true, SenseHelper.Line);
+                r.Y = ItemRectangle.Bottom - h;
+                SenseHelper.Arrow(g, r, false, SenseHelper.Line);
             }
 
             /// <summary>
@@ -396,6 +419,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawNumericFSControlImage(Graphics g, Rectangle ItemRectangle,
                 bool Expanded, bool IsFocused, bool PairedFocus)
             {
+                DrawNumericControlImage(g, ItemRectangle, Expanded, IsFocused, PairedFocus);
             }
 
             /// <summary>
@@ -408,6 +432,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawOnOffControlDesignerImage(Graphics g, Rectangle ItemRectangle,
                 bool Focused, bool ParentRenderer)
             {
+                DrawOnOffControlImage(g, ItemRectangle, Focused, ParentRenderer, false);
             }
 
             /// <summary>
@@ -451,6 +476,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawButtonControlDesignerImage(Graphics g, Rectangle ItemRectangle)
             {
+                DrawButtonControlImage(g, ItemRectangle, false, false, false);
             }
 
             /// <summary>
@@ -464,6 +490,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawButtonControlImage(Graphics g, Rectangle ItemRectangle,
                 bool Pressed, bool ParentRenderer, bool PairedFocus)
             {
+                SenseHelper.Box(g, ItemRectangle, Pressed ? SenseHelper.Pressed : Color.WhiteSmoke, PairedFocus ? SenseHelper.Focus : SenseHelper.Line);
             }
 
             /// <summary>
@@ -473,6 +500,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawComboControlDesignerImage(Graphics g, Rectangle ItemRectangle)
             {
+                DrawDropdownControlImage(g, ItemRectangle);
             }
 
             /// <summary>
@@ -482,6 +510,9 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawDropdownControlImage(Graphics g, Rectangle ItemRectangle)
             {
+                SenseHelper.Box(g, ItemRectangle, SenseHelper.Back, SenseHelper.Line);
+                int h = ItemRectangle.Height;
+                SenseHelper.Arrow(g, new Rectangle(ItemRectangle.Right - h, ItemRectangle.Y + h * 2 / 5, h, h / 4), false, SenseHelper.Fore);
             }
 
             /// <summary>
@@ -491,6 +522,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawTextboxControlDesignerImage(Graphics g, Rectangle ItemRectangle)
             {
+                SenseHelper.Box(g, ItemRectangle, SenseHelper.Back, SenseHelper.Line);
             }
 
             /// <summary>
@@ -501,6 +533,10 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawTrackbarControlDesignerImage(Graphics g, Rectangle ItemRectangle,
                 bool IsFocused, int Value)
             {
+                DrawTrackbarControlImageBase(g, ItemRectangle, IsFocused);
+                Rectangle bar = Rectangle.Inflate(ItemRectangle, 0, -ItemRectangle.Height / 4);
+                bar.Width = bar.Width * Value / 100;
+                SenseHelper.Box(g, bar, SenseHelper.Line, SenseHelper.Line);
             }
 
             /// <summary>
@@ -511,6 +547,8 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawTrackbarControlImageBase(Graphics g, Rectangle ItemRectangle,
                 bool IsFocused)
             {
+                SenseHelper.Box(g, Rectangle.Inflate(ItemRectangle, 0, -ItemRectangle.Height / 4), SenseHelper.Back,
+                    IsFocused ? SenseHelper.Focus : SenseHelper.Line);
             }
 
             /// <summary>
