@@ -19,6 +19,23 @@ namespace BribeRia.SenseSDK
 		/// </summary>
 		public delegate void ValueChangedEventHandler(object sender, int value);
         public event ValueChangedEventHandler OnValueChanged;
+
+		int min, max = 100, current;
+		bool pressed;
+
+		public SenseNumericControl()
+		{
+			SenseHelper.Attach(this);
+		}
+
+		/// <summary>
+		/// Draws the control; the full-size twin draws through its own helpers.
+		/// </summary>
+		internal virtual void Draw(Graphics g, bool expanded)
+		{
+			Sense.SenseImage.DrawNumericControlImage(g, ClientRectangle, expanded, Focused, false);
+			Sense.SenseFont.DrawNumericControlText(g, current.ToString(), ClientRectangle, Focused);
+		}
         
 		/// <summary>
 		/// Processes the painting of the control's background.
@@ -26,6 +43,7 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">PaintEventArgs for painting.</param>
 		protected override void OnPaintBackground(PaintEventArgs e)
 		{
+			base.OnPaintBackground(e);
 		}
 
 		/// <summary>
@@ -34,6 +52,8 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">PaintEventArgs for painting.</param>
 		protected override void OnPaint(PaintEventArgs e)
 		{
+			Draw(e.Graphics, pressed);
+			base.OnPaint(e);
 		}
 		
 		/// <summary>
@@ -42,6 +62,7 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">EventArgs for on resize.</param>
 		protected override void OnResize(EventArgs e)
 		{
+			base.OnResize(e);
 		}
 
 		/// <summary>
@@ -50,6 +71,8 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">MouseEventArgs for mouse down.</param>
 		protected override void OnMouseDown(MouseEventArgs e)
 		{
+			base.OnMouseDown(e);
+			SenseHelper.Change(ref pressed, true, this);
 		}
 
 		/// <summary>
@@ -58,11 +81,15 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">MouseEventArgs for mouse down.</param>
 		protected override void OnMouseUp(MouseEventArgs e)
 		{
+			base.OnMouseUp(e);
+			SenseHelper.Change(ref pressed, false, this);
+			if (ClientRectangle.Contains(e.Location)) // the upper half steps up, the lower half down
+				Value = current + (e.Y < Height / 2 ? 1 : -1);
 		}
 
         /// <summary>
-        /// Maximum, Minimum and Value are separate setters, and nothing here keeps Value between
-        /// the other two. RefreshProperties.All makes the grid re-read all three after any one of
+        /// Maximum, Minimum and Value are separate setters; each one keeps Value between Minimum
+        /// and Maximum. RefreshProperties.All makes the grid re-read all three after any one of
         /// them changes.
         /// </summary>
         [RefreshProperties(RefreshProperties.All)]
@@ -70,14 +97,14 @@ namespace BribeRia.SenseSDK
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]
         [EditorBrowsable(EditorBrowsableState.Always)]
         [Category("Appearance")]
-        public int Maximum { set { } }
+        public int Maximum { get { return max; } set { max = value; Value = current; } }
 
         [RefreshProperties(RefreshProperties.All)]
         [Browsable(true)]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]
         [EditorBrowsable(EditorBrowsableState.Always)]
         [Category("Appearance")]
-        public int Minimum { set { } }
+        public int Minimum { get { return min; } set { min = value; Value = current; } }
 
         /// <summary>
         /// Value is serialized into designer code like Minimum and Maximum.
@@ -87,13 +114,21 @@ namespace BribeRia.SenseSDK
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]
         [EditorBrowsable(EditorBrowsableState.Always)]
         [Category("Appearance")]
-        public int Value { set { } }
+        public int Value
+        {
+            get { return current; }
+            set
+            {
+                if (SenseHelper.Change(ref current, Math.Max(min, Math.Min(max, value)), this))
+                    OnValueChanged?.Invoke(this, current);
+            }
+        }
         
 		/// <summary>
 		/// Enabled hides Control.Enabled, so a call made through a Control-typed reference still
 		/// reaches the base property.
 		/// </summary>
-		public bool Enabled { set { } }
+		public bool Enabled { get { return base.Enabled; } set { base.Enabled = value; Invalidate(); } }
 
         #region Disabled properties
 

@@ -28,6 +28,13 @@ namespace BribeRia.SenseSDK
 		/// </summary>
 		public delegate void StatusEventHandler(object sender, ItemStatus status);
 		public event StatusEventHandler OnStatusChanged;
+
+		ItemStatus status = ItemStatus.ToggleOff;
+
+		public SenseOnOffControl()
+		{
+			SenseHelper.Attach(this);
+		}
        
 		/// <summary>
 		/// Processes the painting of the control's background.
@@ -35,6 +42,7 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">PaintEventArgs for painting.</param>
 		protected override void OnPaintBackground(PaintEventArgs e)
         {
+            base.OnPaintBackground(e);
         }
 
 		/// <summary>
@@ -43,6 +51,9 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">PaintEventArgs for painting.</param>
 		protected override void OnPaint(PaintEventArgs e)
         {
+            Sense.SenseImage.DrawOnOffControlImage(e.Graphics, ClientRectangle, Focused, false, status == ItemStatus.ToggleOn);
+            Sense.SenseFont.DrawOnOffControlText(e.Graphics, ClientRectangle, Focused, status == ItemStatus.ToggleOn);
+            base.OnPaint(e);
         }
 
         /// <summary>
@@ -51,6 +62,7 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">EventArgs for on resize.</param>
 		protected override void OnResize(EventArgs e)
         {
+            base.OnResize(e);
         }
 
 		/// <summary>
@@ -59,6 +71,7 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">MouseEventArgs for mouse down.</param>
 		protected override void OnMouseDown(MouseEventArgs e)
         {
+            base.OnMouseDown(e);
         }
 
 		/// <summary>
@@ -67,6 +80,9 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">MouseEventArgs for mouse down.</param>
 		protected override void OnMouseUp(MouseEventArgs e)
         {
+            base.OnMouseUp(e);
+            if (ClientRectangle.Contains(e.Location))
+                Status = status == ItemStatus.ToggleOn ? ItemStatus.ToggleOff : ItemStatus.ToggleOn;
         }
 
 		/// <summary>
@@ -78,13 +94,17 @@ namespace BribeRia.SenseSDK
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]
         [EditorBrowsable(EditorBrowsableState.Always)]
         [Category("Appearance")]
-        public ItemStatus Status { set { } }
+        public ItemStatus Status
+        {
+            get { return status; }
+            set { if (SenseHelper.Change(ref status, value, this)) OnStatusChanged?.Invoke(this, value); }
+        }
 
 		/// <summary>
 		/// Enabled hides Control.Enabled rather than overriding it. A call made through a
 		/// Control-typed reference still reaches the base property.
 		/// </summary>
-		public bool Enabled { set { } }
+		public bool Enabled { get { return base.Enabled; } set { base.Enabled = value; Invalidate(); } }
 
         #region Disabled properties
 
