@@ -29,6 +29,8 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">EventArgs for click</param>
 		protected override void OnClick(EventArgs e)
 		{
+			base.OnClick(e);
+			OnSenseClick?.Invoke(this);
         }
 		/// <summary>
 		/// The event handler for the Translucent Form's MouseDown event
@@ -40,6 +42,8 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">MouseEventArgs for mouse down.</param>
 		protected override void OnMouseDown(MouseEventArgs e)
 		{
+			base.OnMouseDown(e);
+			OnSenseMouseDown?.Invoke(this, e.X, e.Y);
 		}
 
 		/// <summary>
@@ -53,6 +57,8 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">MouseEventArgs for mouse up.</param>
 		protected override void OnMouseUp(MouseEventArgs e)
 		{
+			base.OnMouseUp(e);
+			OnSenseMouseUp?.Invoke(this, e.X, e.Y);
 		}
 		
         /// <summary>
@@ -72,6 +78,7 @@ namespace BribeRia.SenseSDK
 		/// <param name="e"></param>
 		protected override void OnPaintBackground(PaintEventArgs e)
 		{
+			base.OnPaintBackground(e);
 		}
 
 		/// <summary>
@@ -80,6 +87,8 @@ namespace BribeRia.SenseSDK
 		/// <param name="e">PaintEventArgs for paint</param>
 		protected override void OnPaint(PaintEventArgs e)
 		{
+			base.OnPaint(e);
+			OnRender?.Invoke(e.Graphics);
 		}
 	}
 }
