@@ -69,6 +69,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="Text">Text to draw.</param>
             public static void DrawHeaderControlText(Graphics g, string Text, Rectangle TextRectangle)
             {
+                PanelPaint.Text(g, Text, Rectangle.Inflate(TextRectangle, -6, 0), 10, FontStyle.Bold, Color.White);
             }
 
             /// <summary>
@@ -79,6 +80,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="TextRectangle">Text rectangle.</param>
             public static void DrawPanelDividerText(Graphics g, string Text, Rectangle TextRectangle)
             {
+                PanelPaint.Text(g, Text, Rectangle.Inflate(TextRectangle, -6, 0), 8, FontStyle.Bold, Color.White);
             }
 
             /// <summary>
@@ -91,6 +93,8 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawPanelNumericText(Graphics g, string Text, Rectangle TextRectangle,
                 bool Disabled)
             {
+                PanelPaint.Text(g, Text, TextRectangle, 9, FontStyle.Bold, Disabled ? Color.Gray : Color.Black,
+                    StringAlignment.Center);
             }
 
             /// <summary>
@@ -107,6 +111,8 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawPanelPrimaryText(Graphics g, string Text, Rectangle TextRectangle,
                 int ItemHeight, int ItemWidth, bool ThumbnailVisible, bool PairedStatus, bool Disabled)
             {
+                PanelPaint.Text(g, Text, PanelPaint.TextArea(TextRectangle, ItemHeight, ItemWidth, ThumbnailVisible,
+                    PairedStatus), 9, FontStyle.Regular, Disabled ? Color.Gray : Color.Black);
             }
 
             /// <summary>
@@ -123,6 +129,8 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawPanelSecondaryText(Graphics g, string Text, Rectangle TextRectangle,
                 int ItemHeight, int ItemWidth, bool ThumbnailVisible, bool PairedStatus, bool Disabled)
             {
+                PanelPaint.Text(g, Text, PanelPaint.TextArea(TextRectangle, ItemHeight, ItemWidth, ThumbnailVisible,
+                    PairedStatus), 8, FontStyle.Regular, Disabled ? Color.Silver : Color.DimGray);
             }
 
             /// <summary>
@@ -177,6 +185,8 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="IsFocused">Whether the control is focused.</param>
             public static void DrawOnOffPanelText(Graphics g, Rectangle TextRectangle, bool IsFocused, bool selected)
             {
+                PanelPaint.Text(g, selected ? "ON" : "OFF", TextRectangle, 8, FontStyle.Bold,
+                    selected ? Color.White : Color.Black, StringAlignment.Center);
             }
 
             /// <summary>
@@ -189,6 +199,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawComboPanelLabelText(Graphics g, string Text, Rectangle TextRectangle,
                 bool IsFocused)
             {
+                PanelPaint.Text(g, Text, TextRectangle, 8, IsFocused ? FontStyle.Bold : FontStyle.Regular, Color.DimGray);
             }
 
             /// <summary>
@@ -201,6 +212,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawTextboxPanelLabelText(Graphics g, string Text, Rectangle TextRectangle,
                 bool IsFocused)
             {
+                DrawComboPanelLabelText(g, Text, TextRectangle, IsFocused);
             }
 
             /// <summary>
@@ -263,6 +275,15 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ImageRectangle">Area to occupy.</param>
             public static void DrawTransparentImage(Graphics g, Image Image, Rectangle ImageRectangle)
             {
+                if (Image == null)
+                    return;
+                // The colour of the top-left pixel is drawn transparent.
+                using (var attributes = new System.Drawing.Imaging.ImageAttributes())
+                {
+                    if (Image is Bitmap bitmap)
+                        attributes.SetColorKey(bitmap.GetPixel(0, 0), bitmap.GetPixel(0, 0));
+                    g.DrawImage(Image, ImageRectangle, 0, 0, Image.Width, Image.Height, GraphicsUnit.Pixel, attributes);
+                }
             }
 
             /// <summary>
@@ -272,6 +293,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawHeaderControlDesignerImage(Graphics g, Rectangle ItemRectangle)
             {
+                DrawHeaderControlImage(g, ItemRectangle.Height, ItemRectangle.Top);
             }
 
             /// <summary>
@@ -282,6 +304,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemPosition">Header top offset.</param>
             public static void DrawHeaderControlImage(Graphics g, int ItemHeight, int ItemPosition)
             {
+                PanelPaint.Band(g, PanelPaint.Dark, ItemHeight, ItemPosition);
             }
 
             /// <summary>
@@ -291,6 +314,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawScrollIndicator(Graphics g, Rectangle ItemRectangle)
             {
+                PanelPaint.Fill(g, Color.FromArgb(160, Color.Gray), ItemRectangle);
             }
 
             /// <summary>
@@ -300,6 +324,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawPanelItemSelectedImage(Graphics g, Rectangle ItemRectangle)
             {
+                PanelPaint.Fill(g, PanelPaint.Highlight, ItemRectangle);
             }
 
             /// <summary>
@@ -310,6 +335,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemPosition">Item position.</param>
             public static void DrawPanelDividerImage(Graphics g, int ItemHeight, int ItemPosition)
             {
+                PanelPaint.Band(g, Color.Gray, ItemHeight, ItemPosition);
             }
 
             /// <summary>
@@ -320,6 +346,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ImageRectangle">Thumbnail area.</param>
             public static void DrawPanelThumbnailImage(Graphics g, Image ImageSource, Rectangle ImageRectangle)
             {
+                DrawTransparentImage(g, ImageSource, ImageRectangle);
             }
 
             /// <summary>
@@ -330,6 +357,19 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ImageRectangle">Thumbnail area.</param>
             public static void DrawPanelThumbnailIImage(Graphics g, Microsoft.Drawing.IImage ImageSource, Rectangle ImageRectangle)
             {
+                if (ImageSource == null)
+                    return;
+                // The native call reads the rectangle as left, top, right, bottom.
+                var bounds = new Rectangle(ImageRectangle.Left, ImageRectangle.Top, ImageRectangle.Right, ImageRectangle.Bottom);
+                System.IntPtr hdc = g.GetHdc();
+                try
+                {
+                    ImageSource.Draw(hdc, ref bounds, System.IntPtr.Zero);
+                }
+                finally
+                {
+                    g.ReleaseHdc(hdc);
+                }
             }
 
             /// <summary>
@@ -339,6 +379,12 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="IsChecked">Whether the item is checked.</param>
             public static void DrawRadioControlDesignerImage(Graphics g, bool IsChecked, bool ParentRenderer)
             {
+                if (!ParentRenderer)
+                    g.Clear(Color.White);
+                g.FillEllipse(Brushes.White, 1, 1, 18, 18);
+                g.DrawEllipse(Pens.Gray, 1, 1, 18, 18);
+                if (IsChecked)
+                    g.FillEllipse(Brushes.Black, 6, 6, 9, 9);
             }
 
             /// <summary>
@@ -348,6 +394,12 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="IsChecked">Whether the item is checked.</param>
             public static void DrawCheckboxControlDesignerImage(Graphics g, bool IsChecked, bool ParentRenderer)
             {
+                if (!ParentRenderer)
+                    g.Clear(Color.White);
+                PanelPaint.Box(g, new Rectangle(1, 1, 19, 19), Color.White, Color.Gray);
+                if (IsChecked)
+                    using (var pen = new Pen(Color.Black, 2))
+                        g.DrawLines(pen, new[] { new Point(5, 10), new Point(9, 14), new Point(15, 5) });
             }
 
             /// <summary>
@@ -421,6 +473,9 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawOnOffControlImage(Graphics g, Rectangle ItemRectangle,
                 bool Focused, bool ParentRenderer, bool Selected)
             {
+                if (!ParentRenderer)
+                    g.Clear(Color.White);
+                PanelPaint.Box(g, ItemRectangle, Selected ? PanelPaint.On : PanelPaint.Light, Focused ? PanelPaint.Focus : Color.Gray);
             }
 
             /// <summary>
@@ -433,6 +488,15 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawPanelNumericImageState(Graphics g, Rectangle ItemRectangle,
                 bool Disabled, bool ItemFocused)
             {
+                int w = ItemRectangle.Width / 3;
+                Color line = ItemFocused ? PanelPaint.Focus : Color.Gray, ink = Disabled ? Color.Silver : Color.Black;
+                var minus = new Rectangle(ItemRectangle.X, ItemRectangle.Y, w, ItemRectangle.Height);
+                var plus = new Rectangle(ItemRectangle.Right - w, ItemRectangle.Y, w, ItemRectangle.Height);
+                PanelPaint.Box(g, ItemRectangle, Color.White, line);
+                PanelPaint.Box(g, minus, PanelPaint.Light, line);
+                PanelPaint.Box(g, plus, PanelPaint.Light, line);
+                PanelPaint.Text(g, "-", minus, 12, FontStyle.Bold, ink, StringAlignment.Center);
+                PanelPaint.Text(g, "+", plus, 12, FontStyle.Bold, ink, StringAlignment.Center);
             }
 
             /// <summary>
@@ -442,6 +506,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawPanelSeparatorImage(Graphics g, Rectangle ItemRectangle)
             {
+                g.DrawLine(Pens.Gainsboro, ItemRectangle.Left, ItemRectangle.Bottom - 1, ItemRectangle.Right, ItemRectangle.Bottom - 1);
             }
 
             /// <summary>
@@ -521,6 +586,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawPanelTrackbarImageBase(Graphics g, Rectangle ItemRectangle,
                 bool IsFocused)
             {
+                PanelPaint.Box(g, ItemRectangle, PanelPaint.Light, IsFocused ? PanelPaint.Focus : Color.Gray);
             }
 
         }
