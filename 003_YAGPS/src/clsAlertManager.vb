@@ -1,7 +1,7 @@
 Public Class clsAlertManager
     Private _Speed As Double
 
-    Public Declare Function PlaySound Lib "coredll.dll" (ByRef _
+    Public Declare Function PlaySound Lib "coredll.dll" (ByVal _
     pszSound As String, ByVal hMod As IntPtr, ByVal sf As SoundEnum) As Boolean
 
     ''' <summary>

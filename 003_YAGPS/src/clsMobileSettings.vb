@@ -159,7 +159,7 @@ Public Class clsMobileSettings
             Dim asm As Assembly = Assembly.GetExecutingAssembly
             ' This is the directory of the executing assembly's CodeBase; template.xml is looked
             ' up here.
-            Return Path.GetDirectoryName(asm.GetName().CodeBase)
+            Return Path.GetDirectoryName(New Uri(asm.GetName().CodeBase).LocalPath)
         End Get
     End Property
     Private _AppPath As String

@@ -98,7 +98,7 @@ Public Class clsPosition
     End Function
 
     ''' <summary>
-    ''' Computes Z = m × (PDOP + 1) + 100 with m = -99/49. PDOP 1 gives about 95.92 and PDOP 10
+    ''' Computes Z = m × (PDOP + 1) + 100 with m = -99/49. PDOP 1 gives about 95.96 and PDOP 10
     ''' about 77.78. The result is not clamped and goes negative above about 48.5.
     ''' </summary>
     Private Function PopulateAccuracy(ByVal PositionDilutionOfPrecision As Double) As Double

@@ -108,7 +108,7 @@ Public Class frmSetup
         ' Each subfolder of AppPath\Sounds becomes one language, named by its last path part. For
         ' example, "...\Sounds\English" becomes "English". An empty Sounds folder gives an empty
         ' list.
-        Return IO.Directory.GetDirectories(sPath).Select(Function(U) New BribeRia.SenseSDK.SensePanelComboItem.Item With {.Text = U.Replace(IO.Path.GetDirectoryName(U) & "\", "")}).ToList
+        Return IO.Directory.GetDirectories(sPath).Select(Function(U) New BribeRia.SenseSDK.SensePanelComboItem.Item With {.Text = U.Replace(IO.Path.GetDirectoryName(U) & IO.Path.DirectorySeparatorChar, "")}).ToList
     End Function
 
 #End Region
