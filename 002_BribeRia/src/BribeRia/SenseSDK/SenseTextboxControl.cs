@@ -45,7 +45,7 @@ namespace BribeRia.SenseSDK
 
 		protected override void OnPaint(PaintEventArgs e)
 		{
-			SenseHelper.Box(e.Graphics, ClientRectangle, SenseHelper.Back, box.Focused ? SenseHelper.Focus : SenseHelper.Line);
+			SenseHelper.Box(e.Graphics, ClientRectangle, SenseHelper.Back, SenseHelper.Border(box.Focused));
 			base.OnPaint(e);
 		}
 	}

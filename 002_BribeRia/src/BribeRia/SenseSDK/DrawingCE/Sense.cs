@@ -72,7 +72,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="Text">Text to draw.</param>
             public static void DrawHeaderControlText(Graphics g, string Text, Rectangle TextRectangle)
             {
-                PanelPaint.Text(g, Text, Rectangle.Inflate(TextRectangle, -6, 0), 10, FontStyle.Bold, Color.White);
+                SenseHelper.Text(g, Text, Rectangle.Inflate(TextRectangle, -6, 0), SenseHelper.Back, 13, true, HorizontalAlignment.Left);
             }
 
             /// <summary>
@@ -83,7 +83,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="TextRectangle">Text rectangle.</param>
             public static void DrawPanelDividerText(Graphics g, string Text, Rectangle TextRectangle)
             {
-                PanelPaint.Text(g, Text, Rectangle.Inflate(TextRectangle, -6, 0), 8, FontStyle.Bold, Color.White);
+                SenseHelper.Text(g, Text, Rectangle.Inflate(TextRectangle, -6, 0), SenseHelper.Back, 11, true, HorizontalAlignment.Left);
             }
 
             /// <summary>
@@ -96,8 +96,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawPanelNumericText(Graphics g, string Text, Rectangle TextRectangle,
                 bool Disabled)
             {
-                PanelPaint.Text(g, Text, TextRectangle, 9, FontStyle.Bold, Disabled ? Color.Gray : Color.Black,
-                    StringAlignment.Center);
+                SenseHelper.Text(g, Text, TextRectangle, SenseHelper.TextColor(false, Disabled), 12, true);
             }
 
             /// <summary>
@@ -114,8 +113,8 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawPanelPrimaryText(Graphics g, string Text, Rectangle TextRectangle,
                 int ItemHeight, int ItemWidth, bool ThumbnailVisible, bool PairedStatus, bool Disabled)
             {
-                PanelPaint.Text(g, Text, PanelPaint.TextArea(TextRectangle, ItemHeight, ItemWidth, ThumbnailVisible,
-                    PairedStatus), 9, FontStyle.Regular, Disabled ? Color.Gray : Color.Black);
+                SenseHelper.Text(g, Text, SenseHelper.TextArea(TextRectangle, ItemHeight, ItemWidth, ThumbnailVisible,
+                    PairedStatus), SenseHelper.TextColor(false, Disabled), 12, false, HorizontalAlignment.Left);
             }
 
             /// <summary>
@@ -132,8 +131,8 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawPanelSecondaryText(Graphics g, string Text, Rectangle TextRectangle,
                 int ItemHeight, int ItemWidth, bool ThumbnailVisible, bool PairedStatus, bool Disabled)
             {
-                PanelPaint.Text(g, Text, PanelPaint.TextArea(TextRectangle, ItemHeight, ItemWidth, ThumbnailVisible,
-                    PairedStatus), 8, FontStyle.Regular, Disabled ? Color.Silver : Color.DimGray);
+                SenseHelper.Text(g, Text, SenseHelper.TextArea(TextRectangle, ItemHeight, ItemWidth, ThumbnailVisible,
+                    PairedStatus), Disabled ? Color.Silver : Color.DimGray, 11, false, HorizontalAlignment.Left);
             }
 
             /// <summary>
@@ -193,8 +192,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="IsFocused">Whether the control is focused.</param>
             public static void DrawOnOffPanelText(Graphics g, Rectangle TextRectangle, bool IsFocused, bool selected)
             {
-                PanelPaint.Text(g, selected ? "ON" : "OFF", TextRectangle, 8, FontStyle.Bold,
-                    selected ? Color.White : Color.Black, StringAlignment.Center);
+                SenseHelper.Text(g, selected ? "ON" : "OFF", TextRectangle, selected ? SenseHelper.Back : SenseHelper.Fore, 11, true);
             }
 
             /// <summary>
@@ -207,7 +205,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawComboPanelLabelText(Graphics g, string Text, Rectangle TextRectangle,
                 bool IsFocused)
             {
-                PanelPaint.Text(g, Text, TextRectangle, 8, IsFocused ? FontStyle.Bold : FontStyle.Regular, Color.DimGray);
+                SenseHelper.Text(g, Text, TextRectangle, Color.DimGray, 11, IsFocused, HorizontalAlignment.Left);
             }
 
             /// <summary>
@@ -318,7 +316,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemPosition">Header top offset.</param>
             public static void DrawHeaderControlImage(Graphics g, int ItemHeight, int ItemPosition)
             {
-                PanelPaint.Band(g, PanelPaint.Dark, ItemHeight, ItemPosition);
+                SenseHelper.Band(g, SenseHelper.Dark, ItemHeight, ItemPosition);
             }
 
             /// <summary>
@@ -328,7 +326,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawScrollIndicator(Graphics g, Rectangle ItemRectangle)
             {
-                PanelPaint.Fill(g, Color.FromArgb(160, Color.Gray), ItemRectangle);
+                SenseHelper.Fill(g, Color.FromArgb(160, SenseHelper.Line), ItemRectangle);
             }
 
             /// <summary>
@@ -338,7 +336,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemRectangle">Item area.</param>
             public static void DrawPanelItemSelectedImage(Graphics g, Rectangle ItemRectangle)
             {
-                PanelPaint.Fill(g, PanelPaint.Highlight, ItemRectangle);
+                SenseHelper.Fill(g, SenseHelper.Highlight, ItemRectangle);
             }
 
             /// <summary>
@@ -349,7 +347,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             /// <param name="ItemPosition">Item position.</param>
             public static void DrawPanelDividerImage(Graphics g, int ItemHeight, int ItemPosition)
             {
-                PanelPaint.Band(g, Color.Gray, ItemHeight, ItemPosition);
+                SenseHelper.Band(g, SenseHelper.Line, ItemHeight, ItemPosition);
             }
 
             /// <summary>
@@ -410,7 +408,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             {
                 if (!ParentRenderer)
                     g.Clear(Color.White);
-                PanelPaint.Box(g, new Rectangle(1, 1, 19, 19), Color.White, Color.Gray);
+                SenseHelper.Box(g, new Rectangle(1, 1, 19, 19), SenseHelper.Back, SenseHelper.Line);
                 if (IsChecked)
                     using (var pen = new Pen(Color.Black, 2))
                         g.DrawLines(pen, new[] { new Point(5, 10), new Point(9, 14), new Point(15, 5) });
@@ -452,7 +450,7 @@ namespace BribeRia.SenseSDK.DrawingCE
                 bool Expanded, bool IsFocused, bool PairedFocus)
             {
                 SenseHelper.Box(g, ItemRectangle, Expanded ? SenseHelper.Pressed : SenseHelper.Back,
-                    IsFocused || PairedFocus ? SenseHelper.Focus : SenseHelper.Line);
+                    SenseHelper.Border(IsFocused || PairedFocus));
                 int h = ItemRectangle.Height / 4;
                 Rectangle r = new Rectangle(ItemRectangle.X, ItemRectangle.Y + h / 2, ItemRectangle.Width, h / 2);
                 SenseHelper.Arrow(g, r, true, SenseHelper.Line);
@@ -500,7 +498,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             {
                 if (!ParentRenderer)
                     g.Clear(Color.White);
-                PanelPaint.Box(g, ItemRectangle, Selected ? PanelPaint.On : PanelPaint.Light, Focused ? PanelPaint.Focus : Color.Gray);
+                SenseHelper.Box(g, ItemRectangle, Selected ? SenseHelper.On : SenseHelper.Light, SenseHelper.Border(Focused));
             }
 
             /// <summary>
@@ -514,14 +512,14 @@ namespace BribeRia.SenseSDK.DrawingCE
                 bool Disabled, bool ItemFocused)
             {
                 int w = ItemRectangle.Width / 3;
-                Color line = ItemFocused ? PanelPaint.Focus : Color.Gray, ink = Disabled ? Color.Silver : Color.Black;
+                Color line = SenseHelper.Border(ItemFocused), ink = Disabled ? Color.Silver : SenseHelper.Fore;
                 var minus = new Rectangle(ItemRectangle.X, ItemRectangle.Y, w, ItemRectangle.Height);
                 var plus = new Rectangle(ItemRectangle.Right - w, ItemRectangle.Y, w, ItemRectangle.Height);
-                PanelPaint.Box(g, ItemRectangle, Color.White, line);
-                PanelPaint.Box(g, minus, PanelPaint.Light, line);
-                PanelPaint.Box(g, plus, PanelPaint.Light, line);
-                PanelPaint.Text(g, "-", minus, 12, FontStyle.Bold, ink, StringAlignment.Center);
-                PanelPaint.Text(g, "+", plus, 12, FontStyle.Bold, ink, StringAlignment.Center);
+                SenseHelper.Box(g, ItemRectangle, SenseHelper.Back, line);
+                SenseHelper.Box(g, minus, SenseHelper.Light, line);
+                SenseHelper.Box(g, plus, SenseHelper.Light, line);
+                SenseHelper.Text(g, "-", minus, ink, 16, true);
+                SenseHelper.Text(g, "+", plus, ink, 16, true);
             }
 
             /// <summary>
@@ -555,7 +553,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawButtonControlImage(Graphics g, Rectangle ItemRectangle,
                 bool Pressed, bool ParentRenderer, bool PairedFocus)
             {
-                SenseHelper.Box(g, ItemRectangle, Pressed ? SenseHelper.Pressed : Color.WhiteSmoke, PairedFocus ? SenseHelper.Focus : SenseHelper.Line);
+                SenseHelper.Box(g, ItemRectangle, Pressed ? SenseHelper.Pressed : Color.WhiteSmoke, SenseHelper.Border(PairedFocus));
             }
 
             /// <summary>
@@ -613,7 +611,7 @@ namespace BribeRia.SenseSDK.DrawingCE
                 bool IsFocused)
             {
                 SenseHelper.Box(g, Rectangle.Inflate(ItemRectangle, 0, -ItemRectangle.Height / 4), SenseHelper.Back,
-                    IsFocused ? SenseHelper.Focus : SenseHelper.Line);
+                    SenseHelper.Border(IsFocused));
             }
 
             /// <summary>
@@ -624,7 +622,7 @@ namespace BribeRia.SenseSDK.DrawingCE
             public static void DrawPanelTrackbarImageBase(Graphics g, Rectangle ItemRectangle,
                 bool IsFocused)
             {
-                PanelPaint.Box(g, ItemRectangle, PanelPaint.Light, IsFocused ? PanelPaint.Focus : Color.Gray);
+                SenseHelper.Box(g, ItemRectangle, SenseHelper.Light, SenseHelper.Border(IsFocused));
             }
 
         }

@@ -9,8 +9,14 @@ namespace BribeRia.SenseSDK.DrawingCE
 	/// </summary>
 	internal static class SenseHelper
 	{
+		/// <summary>
+		/// Room kept at a panel item's right for its switch, box or buttons.
+		/// </summary>
+		internal const int PairedWidth = 104;
+
 		internal static readonly Color Fore = Color.Black, Back = Color.White, Line = Color.Gray,
-			Focus = Color.RoyalBlue, Pressed = Color.LightGray;
+			Focus = Color.RoyalBlue, Pressed = Color.LightGray, Dark = Color.FromArgb(64, 64, 64),
+			Light = Color.Gainsboro, Highlight = Color.FromArgb(200, 220, 250), On = Color.FromArgb(60, 160, 60);
 
 		internal static Color TextColor(bool focused, bool disabled)
 		{
@@ -35,10 +41,37 @@ namespace BribeRia.SenseSDK.DrawingCE
 			}
 		}
 
+		internal static Color Border(bool focused)
+		{
+			return focused ? Focus : Line;
+		}
+
+		/// <summary>
+		/// The part of a panel item's row left for its texts.
+		/// </summary>
+		internal static Rectangle TextArea(Rectangle r, int itemHeight, int itemWidth, bool thumbnail, bool paired)
+		{
+			int left = r.X + 6 + (thumbnail ? itemHeight : 0);
+			return new Rectangle(left, r.Y, r.X + itemWidth - (paired ? PairedWidth : 6) - left, r.Height);
+		}
+
+		internal static void Fill(Graphics g, Color color, RectangleF r)
+		{
+			using (var brush = new SolidBrush(color))
+				g.FillRectangle(brush, r);
+		}
+
+		/// <summary>
+		/// A band across the whole width being drawn.
+		/// </summary>
+		internal static void Band(Graphics g, Color color, int height, int top)
+		{
+			Fill(g, color, new RectangleF(0, top, g.VisibleClipBounds.Right, height));
+		}
+
 		internal static void Box(Graphics g, Rectangle r, Color fill, Color border)
 		{
-			using (var brush = new SolidBrush(fill))
-				g.FillRectangle(brush, r);
+			Fill(g, fill, r);
 			using (var pen = new Pen(border))
 				g.DrawRectangle(pen, r.X, r.Y, r.Width - 1, r.Height - 1);
 		}
