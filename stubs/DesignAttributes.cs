@@ -8,14 +8,12 @@ namespace Microsoft.CompactFramework.Design
     [AttributeUsage(AttributeTargets.Class)]
     public sealed class DesktopCompatibleAttribute : Attribute
     {
-        public DesktopCompatibleAttribute(bool desktopCompatible) { DesktopCompatible = desktopCompatible; }
-        public bool DesktopCompatible { get; private set; }
+        public DesktopCompatibleAttribute(bool desktopCompatible) { }
     }
 
     [AttributeUsage(AttributeTargets.Class)]
     public sealed class ApplyDeviceDefaultsAttribute : Attribute
     {
-        public ApplyDeviceDefaultsAttribute(object device, string propertyName, bool apply) { PropertyName = propertyName; }
-        public string PropertyName { get; private set; }
+        public ApplyDeviceDefaultsAttribute(object device, string propertyName, bool apply) { }
     }
 }

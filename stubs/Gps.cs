@@ -31,23 +31,20 @@ namespace Microsoft.WindowsMobile.Samples.Location
         public double Latitude { get; set; }
         public bool LatitudeValid { get; set; }
         public double Longitude { get; set; }
-        public bool LongitudeValid { get; set; }
         public double EllipsoidAltitude { get; set; }
-        public bool EllipsoidAltitudeValid { get; set; }
         /// <summary>The track gives one altitude; it stands for both altitudes.</summary>
         public double SeaLevelAltitude { get; set; }
         public double Speed { get; set; }
         public bool SpeedValid { get; set; }
         public double Heading { get; set; }
-        public bool HeadingValid { get; set; }
         public double PositionDilutionOfPrecision { get; set; }
         public bool PositionDilutionOfPrecisionValid { get; set; }
         public int SatelliteCount { get; set; }
         public bool SatelliteCountValid { get; set; }
         public DateTime Time { get; set; }
-        public Satellite[] SatellitesInView { get; set; }
+        Satellite[] satellitesInView;
 
-        public Satellite[] GetSatellitesInView() { return SatellitesInView; }
+        public Satellite[] GetSatellitesInView() { return satellitesInView; }
 
         /// <summary>Reads one track line; see the top of this file for its fields.</summary>
         public static GpsPosition Parse(string line)
@@ -56,16 +53,16 @@ namespace Microsoft.WindowsMobile.Samples.Location
             var p = new GpsPosition { Time = DateTime.UtcNow };
             double v;
             p.LatitudeValid = Field(f, 0, out v); p.Latitude = v;
-            p.LongitudeValid = Field(f, 1, out v); p.Longitude = v;
-            p.EllipsoidAltitudeValid = Field(f, 2, out v); p.EllipsoidAltitude = v; p.SeaLevelAltitude = v;
+            Field(f, 1, out v); p.Longitude = v;
+            Field(f, 2, out v); p.EllipsoidAltitude = v; p.SeaLevelAltitude = v;
             p.SpeedValid = Field(f, 3, out v); p.Speed = v;
-            p.HeadingValid = Field(f, 4, out v); p.Heading = v;
+            Field(f, 4, out v); p.Heading = v;
             p.PositionDilutionOfPrecisionValid = Field(f, 5, out v); p.PositionDilutionOfPrecision = v;
             string snr = f.Length > 6 ? f[6].Trim() : "";
             p.SatelliteCountValid = snr.Length > 0;
-            p.SatellitesInView = snr.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries)
+            p.satellitesInView = snr.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries)
                 .Select(s => new Satellite { SignalStrength = int.Parse(s, CultureInfo.InvariantCulture) }).ToArray();
-            p.SatelliteCount = p.SatellitesInView.Length;
+            p.SatelliteCount = p.satellitesInView.Length;
             return p;
         }
 

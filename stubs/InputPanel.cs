@@ -16,7 +16,7 @@ namespace Microsoft.WindowsCE.Forms
     public class InputPanel : Component
     {
         /// <summary>Height in pixels the keyboard takes at the bottom of the screen.</summary>
-        public const int KeyboardHeight = 80;
+        const int KeyboardHeight = 80;
 
         bool enabled;
 
