@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
