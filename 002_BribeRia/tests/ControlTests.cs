@@ -132,7 +132,7 @@ public class ControlTests
 		{
 			var c = new SenseComboControl { Bounds = new Rectangle(10, 10, 181, 28), MaxDropdowns = 4 };
 			foreach (var s in "a b c d e f".Split())
-				c.Items.Add(new SenseComboControl.Item(s, s.ToUpper()));
+				c.Items.Add(new SensePanelComboItem.Item(s, s.ToUpper()));
 			var seen = new List<int>();
 			c.OnSelectedIndexChanged += (s, i) => seen.Add(i);
 			form.Controls.Add(c);
@@ -156,8 +156,8 @@ public class ControlTests
 		using (var form = new Form { ClientSize = new Size(240, 150) })
 		{
 			var c = new SenseComboControl { Bounds = new Rectangle(10, 120, 181, 28) };
-			c.Items.Add(new SenseComboControl.Item("a", 1));
-			c.Items.Add(new SenseComboControl.Item("b", 2));
+			c.Items.Add(new SensePanelComboItem.Item("a", 1));
+			c.Items.Add(new SensePanelComboItem.Item("b", 2));
 			form.Controls.Add(c);
 			form.Show();
 			c.DroppedDown = true;

@@ -15,26 +15,6 @@ namespace BribeRia.SenseSDK
 	[ApplyDeviceDefaults(null, "Size", false)]
 	public class SenseComboControl : Control
 	{
-		/// <summary>
-		/// An entry: the text shown and the value it stands for.
-		/// </summary>
-		public class Item
-		{
-			public Item(string text, object value)
-			{
-				Text = text;
-				Value = value;
-			}
-
-			public string Text { get; set; }
-			public object Value { get; set; }
-
-			public override string ToString()
-			{
-				return Text;
-			}
-		}
-
 		public delegate void SelectedIndexChangedEventHandler(object sender, int index);
 		public event SelectedIndexChangedEventHandler OnSelectedIndexChanged;
 
@@ -46,7 +26,7 @@ namespace BribeRia.SenseSDK
 			SenseHelper.Attach(this);
 		}
 
-		public List<Item> Items { get; } = new List<Item>();
+		public List<SensePanelComboItem.Item> Items { get; } = new List<SensePanelComboItem.Item>();
 
 		/// <summary>
 		/// How many rows the drop-down shows at once; more scroll.
@@ -63,7 +43,7 @@ namespace BribeRia.SenseSDK
 
 		public object SelectedValue { get { return Selected == null ? null : Selected.Value; } }
 
-		Item Selected { get { return index >= 0 && index < Items.Count ? Items[index] : null; } }
+		SensePanelComboItem.Item Selected { get { return index >= 0 && index < Items.Count ? Items[index] : null; } }
 
 		/// <summary>
 		/// Whether the drop-down is showing; it opens below the control, or above where the form
@@ -108,7 +88,7 @@ namespace BribeRia.SenseSDK
 				return;
 			Color fill = (e.State & DrawItemState.Selected) != 0 ? SenseHelper.Pressed : SenseHelper.Back;
 			SenseHelper.Box(e.Graphics, e.Bounds, fill, fill);
-			Sense.SenseFont.DrawComboControlDropdownText(e.Graphics, list.Items[e.Index].ToString(),
+			Sense.SenseFont.DrawComboControlDropdownText(e.Graphics, ((SensePanelComboItem.Item)list.Items[e.Index]).Text,
 				new Rectangle(e.Bounds.X + 4, e.Bounds.Y, e.Bounds.Width - 4, e.Bounds.Height), false);
 		}
 
