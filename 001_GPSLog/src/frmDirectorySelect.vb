@@ -28,8 +28,10 @@ Public Class frmDirectorySelect
     Dim allowClose As Boolean = False
 
     ''' <summary>
-    ''' The node last selected. Under Mono the tree loses its selection once the closed dialog's
-    ''' window is gone, and callers read SelectedPath after ShowDialog.
+    ''' The node last selected, which SelectedPath returns first. Under Mono, once the closed
+    ''' dialog's window is gone, the tree's SelectedNode is no longer the user's pick (it is
+    ''' Nothing, or the node selected before the dialog was shown), and callers read SelectedPath
+    ''' after ShowDialog.
     ''' </summary>
     Dim lastSelected As TreeNode
 
@@ -128,9 +130,9 @@ Public Class frmDirectorySelect
     Public Property SelectedPath() As String
         Get
             ' If a node is selected
-            If Not If(tvwTree.SelectedNode, lastSelected) Is Nothing Then
+            If Not If(lastSelected, tvwTree.SelectedNode) Is Nothing Then
                 ' Return the whole path of the selected node
-                Return If(tvwTree.SelectedNode, lastSelected).FullPath.Replace("\\", "\")
+                Return If(lastSelected, tvwTree.SelectedNode).FullPath.Replace("\\", "\")
             Else
                 ' Return nothing
                 Return Nothing

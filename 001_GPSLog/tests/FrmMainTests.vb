@@ -67,11 +67,19 @@ Public Class FrmMainTests
     <Fact>
     Public Sub SelectFolderPutsTheChosenFolderInTheBoxAndResetsTheIdleTimer()
         Dim chosen As String = IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Trips")).FullName
+        form.txtFolder.Text = "\"
         Dim stderr As String = NativeStandardError(
             Sub() Answering(Sub() form.MenuItem1.PerformClick(),
                             Sub(dialog)
+                                ' The dialog opens on the box's root; the user opens the folders
+                                ' down to the chosen one and taps it.
                                 Dim picker As frmDirectorySelect = DirectCast(dialog, frmDirectorySelect)
-                                picker.SelectedPath = chosen
+                                Dim node As TreeNode = picker.tvwTree.Nodes(0)
+                                For Each part As String In chosen.Split("/"c).Skip(1)
+                                    node.Expand()
+                                    node = node.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = part)
+                                Next
+                                picker.tvwTree.SelectedNode = node
                                 Menu(picker, "mniOK").PerformClick()
                             End Sub))
 
