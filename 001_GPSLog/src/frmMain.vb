@@ -48,7 +48,9 @@ Public Class frmMain
 
         Dim strText As String = strtemplate.Replace("{POS}", Pos)
         ' Each stop overwrites loc.kml in the chosen folder.
-        WriteFile(IO.Path.Combine(txtFolder.Text, "loc.kml"), strText)
+        If Not WriteFile(IO.Path.Combine(txtFolder.Text, "loc.kml"), strText) Then
+            MsgBox("Could not write " & IO.Path.Combine(txtFolder.Text, "loc.kml"))
+        End If
     End Sub
     Private Sub objGps_DeviceStateChanged(ByVal sender As Object, ByVal args As DeviceStateChangedEventArgs) Handles objGps.DeviceStateChanged
         MsgBox(args.DeviceState.FriendlyName)
@@ -64,7 +66,7 @@ Public Class frmMain
         If LatestArgs.Position.LatitudeValid Then
             ' Each fix appends a "longitude,latitude,altitude " triple, for example "8.5,47.3,410
             ' ", which is the space-separated order the template's {POS} slot receives.
-            Pos = String.Format("{0}{1},{2},{3} ", Pos, LatestArgs.Position.Longitude, LatestArgs.Position.Latitude, LatestArgs.Position.EllipsoidAltitude)
+            Pos = String.Format(Globalization.CultureInfo.InvariantCulture, "{0}{1},{2},{3} ", Pos, LatestArgs.Position.Longitude, LatestArgs.Position.Latitude, LatestArgs.Position.EllipsoidAltitude)
             UcGuage1.Speed = LatestArgs.Position.Speed
         End If
     End Sub
@@ -84,14 +86,15 @@ Public Class frmMain
     Public Function WriteFile(ByVal strFileName As String, ByVal strContent As String) As Boolean
         Dim bolExec As Boolean = False
         Try
-            Dim newStream As New System.IO.FileStream( _
+            Using newStream As New System.IO.FileStream( _
             strFileName, System.IO.FileMode.Create, _
             System.IO.FileAccess.Write)
-            Dim sw As New System.IO.StreamWriter(newStream)
-            sw.Write(strContent)
-            sw.Flush()
-            newStream.Flush()
-            newStream.Close()
+                Dim sw As New System.IO.StreamWriter(newStream)
+                sw.Write(strContent)
+                sw.Flush()
+                newStream.Flush()
+                newStream.Close()
+            End Using
             bolExec = True
         Catch exp As Exception
             bolExec = False
@@ -113,6 +116,8 @@ Public Class frmMain
     End Sub
 
     Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+        ' Exit while logging stops the GPS and writes the track first, as Stop GPS does.
+        If objGps.Opened Then MenuItem4_Click(sender, e)
         Me.Close()
     End Sub
 

@@ -26,6 +26,8 @@ Public Class ucGuage
         Dim szStringSize As SizeF = objG.MeasureString(Speed.ToString, Me.Font)
         Dim dX As Double = 235 - szStringSize.Width / 2
         objG.DrawString(Speed.ToString, Me.Font, Brush, CSng(dX), 350)
+        Pen.Dispose()
+        Brush.Dispose()
 
     End Sub
     Private Function GetXY(ByVal Speed As Double) As Point

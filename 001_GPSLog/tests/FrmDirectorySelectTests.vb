@@ -57,7 +57,7 @@ Public Class FrmDirectorySelectTests
         dialog.Show()
         dialog.tvwTree.SelectedNode = Nothing
         Dim asked As Boolean = False
-        Answering(Sub() Menu(dialog, "mniOK").PerformClick(), Sub(box) asked = Shows(box, "Select folder please ..."))
+        Answering(Sub() dialog.Menu.MenuItems(0).PerformClick(), Sub(box) asked = Shows(box, "Select folder please ..."))
         Assert.True(asked)
         asked = False
         Answering(Sub() dialog.Close(), Sub(box) asked = Shows(box, "Select folder please."))
@@ -68,7 +68,7 @@ Public Class FrmDirectorySelectTests
     <Fact>
     Public Sub CancelAndClosingWithASelectionSetTheResult()
         dialog.SelectedPath = folder
-        Answering(Sub() dialog.ShowDialog(), Sub(shown) Menu(dialog, "mniCancel").PerformClick())
+        Answering(Sub() dialog.ShowDialog(), Sub(shown) shown.Menu.MenuItems(1).PerformClick())
         Assert.Equal(DialogResult.Cancel, dialog.DialogResult)
         Using other As New frmDirectorySelect
             other.SelectedPath = folder

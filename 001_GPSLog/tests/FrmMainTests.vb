@@ -42,14 +42,31 @@ Public Class FrmMainTests
 
     <Fact>
     Public Sub FixesMoveTheGaugeAndStopWritesTheirTriplesToLocKml()
-        StartGps(Track("47.5,8.25,410,12,0,2,30 30", ",8.3,411,40,0,2,30", "47.75,8.5,412.5,20,0,2,30"))
-        Assert.True(WaitFor(Function() form.UcGuage1.Speed = 20))
-        form.MenuItem4.PerformClick()
+        ' A device set to a decimal-comma language still writes decimal points.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            StartGps(Track("47.5,8.25,410,12,0,2,30 30", ",8.3,411,40,0,2,30", "47.75,8.5,412.5,20,0,2,30"))
+            Assert.True(WaitFor(Function() form.UcGuage1.Speed = 20))
+            form.MenuItem4.PerformClick()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
 
         Dim kml As String = IO.File.ReadAllText(IO.Path.Combine(folder, "loc.kml"))
         Assert.Contains("<coordinates>8.25,47.5,410 8.5,47.75,412.5 </coordinates>", kml)
         Assert.True(form.MenuItem3.Enabled)
         Assert.False(form.MenuItem4.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub StopSaysSoWhenLocKmlCannotBeWritten()
+        StartGps(Track("1,2,3,4,0,2,30"))
+        Assert.True(WaitFor(Function() form.UcGuage1.Speed = 4))
+        form.txtFolder.Text = IO.Path.Combine(folder, "removed card")
+        Dim told As Boolean = False
+        Answering(Sub() form.MenuItem4.PerformClick(), Sub(box) told = Shows(box, "Could not write " & IO.Path.Combine(folder, "removed card", "loc.kml")))
+        Assert.True(told)
     End Sub
 
     <Fact>
@@ -95,9 +112,12 @@ Public Class FrmMainTests
     End Sub
 
     <Fact>
-    Public Sub ExitClosesTheProgram()
+    Public Sub ExitClosesTheProgramAndWritesTheTrackWhileLogging()
+        StartGps(Track("1,2,3,4,0,2,30"))
+        Assert.True(WaitFor(Function() form.UcGuage1.Speed = 4))
         form.MenuItem5.PerformClick()
         Assert.True(form.IsDisposed)
+        Assert.Contains("<coordinates>2,1,3 </coordinates>", IO.File.ReadAllText(IO.Path.Combine(folder, "loc.kml")))
     End Sub
 
 End Class
