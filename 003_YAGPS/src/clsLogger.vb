@@ -26,9 +26,9 @@ Public Class clsLogger
 #Region " KML "
     Sub New()
         Try
-            ' The date and time parts are neither zero-padded nor separated, so the name is only
-            ' as distinct as those joined digits.
-            Dim FName As String = String.Format("{0}-{1}{2}{3}{4}{5}{6}.kml", Glob.MobileSettings.FileTag, Now.Day, Now.Month, Now.Year, Now.Hour, Now.Minute, Now.Second)
+            ' The date and time parts are zero-padded (the year has four digits), so each second
+            ' gives its own name.
+            Dim FName As String = String.Format("{0}-{1:00}{2:00}{3}{4:00}{5:00}{6:00}.kml", Glob.MobileSettings.FileTag, Now.Day, Now.Month, Now.Year, Now.Hour, Now.Minute, Now.Second)
             FileName = IO.Path.Combine(Glob.MobileSettings.KMLFolder, FName)
             ' The template must contain the nodes that the XPath strings below address, and a bare
             ' <kml> root.
@@ -48,7 +48,7 @@ Public Class clsLogger
     ''' </summary>
     Sub KMLSettings()
         Try
-            Dim FName As String = String.Format("{0}-{1}{2}{3}{4}{5}{6}.kml", Glob.MobileSettings.FileTag, Now.Day, Now.Month, Now.Year, Now.Hour, Now.Minute, Now.Second)
+            Dim FName As String = String.Format("{0}-{1:00}{2:00}{3}{4:00}{5:00}{6:00}.kml", Glob.MobileSettings.FileTag, Now.Day, Now.Month, Now.Year, Now.Hour, Now.Minute, Now.Second)
             FileName = IO.Path.Combine(Glob.MobileSettings.KMLFolder, FName)
 
             SetNodeText("//kml/Document/Style/LineStyle/color", ColorName2RGB(Glob.MobileSettings.LineColor), False)
@@ -77,9 +77,9 @@ Public Class clsLogger
                     ' when the next valid fix is saved.
                     UpdateXML()
                     PointReset = PointReset + 1
-                    ' RecordPositionEvery is a string compared numerically. With "1", a placemark
-                    ' is added on every second valid fix, so it is every N+1 fixes.
-                    If PointReset > Glob.MobileSettings.RecordPositionEvery Then
+                    ' RecordPositionEvery is a string compared numerically. With "10", a placemark
+                    ' is added on every tenth valid fix.
+                    If PointReset >= Glob.MobileSettings.RecordPositionEvery Then
                         LogPoint()
                         PointReset = 0
                     End If
@@ -94,10 +94,10 @@ Public Class clsLogger
 
     Private Sub UpdateXML()
         Try
-            ' KML coordinate tuples are longitude,latitude,altitude. The trailing space separates
-            ' the tuples as text is appended.
+            ' KML coordinate tuples are longitude,latitude,altitude, with decimal points whatever
+            ' the device's language. The trailing space separates the tuples as text is appended.
             Dim CoordStr1 As String = "{0},{1},{2} "
-            Dim CoordStr As String = String.Format(CoordStr1, Position.Longitude, Position.Latitude, Position.EllipsoidAltitude)
+            Dim CoordStr As String = String.Format(Globalization.CultureInfo.InvariantCulture, CoordStr1, Position.Longitude, Position.Latitude, Position.EllipsoidAltitude)
             SetNodeText("//kml/Document/Placemark/LineString/coordinates", CoordStr, True)
             ' The whole document is rewritten on each fix, so every save grows with the track
             ' length.
@@ -148,10 +148,11 @@ Public Class clsLogger
             s = s.Replace("<kml>", "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbCrLf & "<kml xmlns=""http://www.opengis.net/kml/2.2"" xmlns:gx=""http://www.google.com/kml/ext/2.2"" xmlns:kml=""http://www.opengis.net/kml/2.2"" xmlns:atom=""http://www.w3.org/2005/Atom"">")
 
             ' Overwrites any existing file with this name.
-            Dim MyWriter As StreamWriter = New StreamWriter(FileName)
-            MyWriter.Write(s)
-            MyWriter.Flush()
-            MyWriter.Close()
+            Using MyWriter As StreamWriter = New StreamWriter(FileName)
+                MyWriter.Write(s)
+                MyWriter.Flush()
+                MyWriter.Close()
+            End Using
         Catch ex As Exception
             modUtil.PushLog("Error in clsLogger.Save: " & ex.Message)
         End Try
@@ -199,11 +200,11 @@ Public Class clsLogger
                 .Elements(elementNameName).Value = String.Format("Point #{0}", PointCounter)
                 .Elements(elementdescription).Value = PointDescBuilder()
 
-                .Elements(elementLookAt).Elements(elementlongitude).Value = Position.Longitude
-                .Elements(elementLookAt).Elements(elementlatitude).Value = Position.Latitude
-                .Elements(elementLookAt).Elements(elementaltitude).Value = Position.EllipsoidAltitude
+                .Elements(elementLookAt).Elements(elementlongitude).Value = Position.Longitude.ToString(Globalization.CultureInfo.InvariantCulture)
+                .Elements(elementLookAt).Elements(elementlatitude).Value = Position.Latitude.ToString(Globalization.CultureInfo.InvariantCulture)
+                .Elements(elementLookAt).Elements(elementaltitude).Value = Position.EllipsoidAltitude.ToString(Globalization.CultureInfo.InvariantCulture)
 
-                .Elements(elementPoint).Elements(elementcoordinates).Value = String.Format("{0},{1},{2}", Position.Longitude, Position.Latitude, Position.EllipsoidAltitude)
+                .Elements(elementPoint).Elements(elementcoordinates).Value = String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", Position.Longitude, Position.Latitude, Position.EllipsoidAltitude)
             End With
 
 

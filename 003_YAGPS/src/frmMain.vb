@@ -161,7 +161,8 @@ Public Class frmMain
             End If
             btnGPSStart.Visible = True
             btnGPSStop.Visible = False
-            ' Stopping the GPS also closes the form.
+            ' Stopping the GPS also closes the form, after the track being recorded is saved.
+            If TrackingMode = True Then objLogger.Save()
             Me.Close()
         Catch ex As Exception
             PushLog("Error in frmMainbtn.GPSStop_OnFinger:" + ex.Message, False)

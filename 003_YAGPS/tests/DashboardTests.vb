@@ -32,15 +32,20 @@ Public Class DashboardTests
     End Sub
 
     <Fact>
-    Public Sub StartOpensTheGpsAndStopClosesItAndTheProgram()
+    Public Sub StartOpensTheGpsAndStopClosesItAndTheProgramKeepingTheTrack()
         Dim gps As Gps = Field(Of Gps)(form, "objGps")
+        ' Tracking on, a placemark every 10 fixes: the tenth and last fix adds one.
+        Answering(Sub() Press(form.btnTrack), Sub(shown) DirectCast(shown, frmTracking).mnStartTracking.PerformClick())
+        Track(Enumerable.Range(1, 10).Select(Function(i) String.Format("47.{0},8.5,400,{0},0,1.5,30", i)))
         Press(form.btnGPSStart)
         Assert.True(gps.Opened)
         Assert.False(form.btnGPSStart.Visible)
         Assert.True(form.btnGPSStop.Visible)
+        Assert.True(WaitFor(Function() form.UcGuage1.Speed = 10 * 1.852))
         Press(form.btnGPSStop)
         Assert.False(gps.Opened)
         Assert.True(form.IsDisposed)
+        Assert.Contains("<name>Point #1</name>", IO.File.ReadAllText(IO.Directory.GetFiles(folder, "Test-*.kml").Single()))
     End Sub
 
     <Fact>
@@ -68,7 +73,7 @@ Public Class DashboardTests
     End Sub
 
     <Fact>
-    Public Sub TrackingLogsTheFixesToAKmlFileInTheChosenFolderWithAPlacemarkEveryNPlusOneFixes()
+    Public Sub TrackingLogsTheFixesToAKmlFileInTheChosenFolderWithAPlacemarkEveryNFixes()
         Dim chosen As String = IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Trips")).FullName
         Answering(Sub() Press(form.btnTrack),
                   Sub(shown)
@@ -83,9 +88,16 @@ Public Class DashboardTests
         Assert.Equal(chosen.Replace("/"c, "\"c), Glob.MobileSettings.KMLFolder)
         Assert.Equal("10", Glob.MobileSettings.RecordPositionEvery)
 
-        Track(Enumerable.Range(10, 12).Select(Function(i) String.Format("47.{0},8.5,400,{0},0,1.5,30", i)))
-        Press(form.btnGPSStart)
-        Assert.True(WaitFor(Function() form.UcGuage1.Speed = 21 * 1.852))
+        ' A device set to a decimal-comma language still writes decimal points.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Track(Enumerable.Range(10, 12).Select(Function(i) String.Format("47.{0},8.5,400,{0},0,1.5,30", i)))
+            Press(form.btnGPSStart)
+            Assert.True(WaitFor(Function() form.UcGuage1.Speed = 21 * 1.852))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
 
         Dim kml As String = IO.File.ReadAllText(IO.Directory.GetFiles(chosen, "Test-*.kml").Single())
         Assert.Contains("<color>7f963eff</color>", kml)
@@ -93,7 +105,8 @@ Public Class DashboardTests
         Assert.Contains("8.5,47.10,400 8.5,47.11,400 ", kml.Replace("47.1,", "47.10,"))
         Assert.Contains("8.5,47.21,400 </coordinates>", kml)
         Assert.Contains("<name>Point #1</name>", kml)
-        Assert.Contains("<coordinates>8.5,47.2,400</coordinates>", kml)
+        Assert.Contains("<latitude>47.19</latitude>", kml)
+        Assert.Contains("<coordinates>8.5,47.19,400</coordinates>", kml)
         Assert.DoesNotContain("Point #2", kml)
     End Sub
 
