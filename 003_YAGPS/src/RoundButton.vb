@@ -55,8 +55,11 @@ Public Class RoundButton
         Else
             x = -Me.Width * 2
         End If
-        ' The image is read from resources on every paint and is never cached.
-        e.Graphics.DrawImage(GetImage, x, 0)
+        ' The image is read from resources on every paint and is never cached, so it is disposed
+        ' once drawn.
+        Using Strip As Bitmap = GetImage()
+            e.Graphics.DrawImage(Strip, x, 0)
+        End Using
     End Sub
 
     Private Function GetImage() As Bitmap

@@ -169,9 +169,8 @@ Public Class clsMobileSettings
             Return _SoundLanguage
         End Get
         Set(value As String)
-            ' Unlike the other setters, this one does not call Save. The value is persisted only
-            ' when another setting changes, or on Load.
             _SoundLanguage = value
+            Save()
         End Set
     End Property
 
@@ -183,21 +182,22 @@ Public Class clsMobileSettings
     ''' </summary>
     Private Sub Save()
         Try
-            Dim k As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\YAGPS", True)
-            k.SetValue("File Tag", FileTag.ToString)
-            k.SetValue("KML Folder", KMLFolder.ToString)
-            k.SetValue("Line Color", LineColor.ToString)
-            k.SetValue("Line Width", LineWidth.ToString)
-            k.SetValue("Record Position Every", RecordPositionEvery.ToString)
-            k.SetValue("Transparency", Transparency.ToString)
-            k.SetValue("Speed Alert", SpeedAlert.ToString)
-            k.SetValue("Speed Alert2", SpeedAlert2.ToString)
-            k.SetValue("Litre Per 100 KM", LitrePer100KM.ToString)
-            k.SetValue("Price Of 20 Litres", PriceOf20Litres.ToString)
-            k.SetValue("Sound Language", SoundLanguage.ToString)
-            k.SetValue("Unit", Unit)
-            k.SetValue("Currency", Currency)
-            k.SetValue("Enable Alerts", EnableAlerts.ToString)
+            Using k As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\YAGPS", True)
+                k.SetValue("File Tag", FileTag.ToString)
+                k.SetValue("KML Folder", KMLFolder.ToString)
+                k.SetValue("Line Color", LineColor.ToString)
+                k.SetValue("Line Width", LineWidth.ToString)
+                k.SetValue("Record Position Every", RecordPositionEvery.ToString)
+                k.SetValue("Transparency", Transparency.ToString)
+                k.SetValue("Speed Alert", SpeedAlert.ToString)
+                k.SetValue("Speed Alert2", SpeedAlert2.ToString)
+                k.SetValue("Litre Per 100 KM", LitrePer100KM.ToString)
+                k.SetValue("Price Of 20 Litres", PriceOf20Litres.ToString)
+                k.SetValue("Sound Language", SoundLanguage.ToString)
+                k.SetValue("Unit", Unit)
+                k.SetValue("Currency", Currency)
+                k.SetValue("Enable Alerts", EnableAlerts.ToString)
+            End Using
 
         Catch ex As Exception
             modUtil.PushLog("Error in clsMobileSettings.Save: " & ex.Message)
@@ -214,7 +214,7 @@ Public Class clsMobileSettings
             If k Is Nothing Then
                 ' The key is created on first run. It is reopened read-only because writes go
                 ' through Save's own writable handle.
-                Registry.CurrentUser.CreateSubKey("Software\YAGPS")
+                Registry.CurrentUser.CreateSubKey("Software\YAGPS").Close()
                 k = Registry.CurrentUser.OpenSubKey("Software\YAGPS")
             End If
             _FileTag = k.GetValue("File Tag", "Tag")
@@ -233,6 +233,7 @@ Public Class clsMobileSettings
             _Unit = k.GetValue("Unit", "Metric")
             _Currency = k.GetValue("Currency", "$")
             _EnableAlerts = k.GetValue("Enable Alerts", "True")
+            k.Close()
             ' Writes the defaults back, so the key holds the full set after the first run.
             Save()
         Catch ex As Exception

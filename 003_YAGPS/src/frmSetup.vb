@@ -116,12 +116,15 @@ Public Class frmSetup
 #Region "Menu"
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        ' Nothing is saved, and the form stays open, until both fuel values are numbers.
+        If Not IsNumeric(objLitrePer100KM.Text) OrElse Not IsNumeric(objPriceOf20Litres.Text) Then
+            MsgBox("Please enter numbers for the fuel consumption.")
+            Exit Sub
+        End If
         Glob.MobileSettings.Unit = objUnit.SelectedText
         Glob.MobileSettings.Currency = objCurrency.Text
         Glob.MobileSettings.SoundLanguage = objSoundLanguage.SelectedText
-        ' CDbl parses with the device's current culture. If a text cannot be converted, this
-        ' raises after Unit, Currency and SoundLanguage are already assigned, and the form stays
-        ' open.
+        ' CDbl parses with the device's current culture, as IsNumeric above does.
         Glob.MobileSettings.LitrePer100KM = CDbl(objLitrePer100KM.Text)
         Glob.MobileSettings.PriceOf20Litres = CDbl(objPriceOf20Litres.Text)
         Glob.MobileSettings.EnableAlerts = (objEnableAlerts.Status = BribeRia.SenseSDK.SensePanelOnOffItem.ItemStatus.On)
@@ -155,6 +158,8 @@ Public Class frmSetup
         If Title.ToString().ToLower() = "frmsetup" Then
             If InputPanel1.Enabled Then
                 Dim ctlFocused As BribeRia.SenseSDK.SenseListControl.ISenseListItem = lstMain.FocusedItem
+                ' The keyboard's own button can show it while no item has focus: nothing to lift.
+                If ctlFocused Is Nothing Then Exit Sub
                 Dim rect As Rectangle = ctlFocused.ClientRectangle
                 ' The item's rectangle is relative to the list, so the list's top (25, below the
                 ' header) is added to get form coordinates.

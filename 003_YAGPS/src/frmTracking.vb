@@ -68,6 +68,7 @@ Public Class frmTracking
         If frm.DialogResult = DialogResult.OK Then
             objFolderPath.SecondaryText = frm.SelectedPath
         End If
+        frm.Dispose()
 
     End Sub
 
@@ -127,6 +128,8 @@ Public Class frmTracking
                 Dim r As Rectangle
 
                 item = lstMain.FocusedItem
+                ' The keyboard's own button can show it while no item has focus: nothing to lift.
+                If item Is Nothing Then Exit Sub
                 r = item.ClientRectangle
                 ' ClientRectangle is relative to the list, so shift it by the list's top before
                 ' comparing it with the visible area.

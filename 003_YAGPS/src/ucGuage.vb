@@ -64,6 +64,8 @@ Public Class ucGuage
         mySz = objG.MeasureString(myText, Me.Font)
         Dim X As Double = 235 - mySz.Width / 2
         objG.DrawString(myText, Me.Font, myBrush, CType(X, Single), 350)
+        myPen.Dispose()
+        myBrush.Dispose()
     End Sub
 
     ''' <summary>

@@ -10,6 +10,12 @@ Public Class ScreenTests
             Assert.Equal("English", Field(Of SensePanelComboItem)(setup, "objSoundLanguage").SelectedText)
             Field(Of SensePanelComboItem)(setup, "objUnit").SelectedText = "Imperial"
             Field(Of SensePanelTextboxItem)(setup, "objCurrency").Text = "EUR"
+            Field(Of SensePanelTextboxItem)(setup, "objLitrePer100KM").Text = "seven"
+            Dim told As Boolean = False
+            Answering(Sub() setup.btnSave.PerformClick(), Sub(box) told = Shows(box, "Please enter numbers for the fuel consumption."))
+            Assert.True(told)
+            Assert.True(setup.Visible)
+            Assert.Equal("Metric", New clsMobileSettings().Unit)
             Field(Of SensePanelTextboxItem)(setup, "objLitrePer100KM").Text = "7"
             Field(Of SensePanelNumericItem)(setup, "objSpeedAlert1").Value = 60
             Dim alerts As SensePanelOnOffItem = Field(Of SensePanelOnOffItem)(setup, "objEnableAlerts")
@@ -38,10 +44,18 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub ATextFieldTakingFocusShowsTheKeyboardAndLiftsTheListAboveIt()
+        ' The keyboard's own button, with no field focused, lifts nothing.
+        Using tracking As New frmTracking
+            tracking.Show()
+            Field(Of Microsoft.WindowsCE.Forms.InputPanel)(tracking, "InputPanel1").Enabled = True
+        End Using
         Using setup As New frmSetup
             setup.Show()
             Dim price As SensePanelTextboxItem = Field(Of SensePanelTextboxItem)(setup, "objPriceOf20Litres")
             Dim before As Rectangle = price.ClientRectangle
+            setup.InputPanel1.Enabled = True
+            setup.InputPanel1.Enabled = False
+            Assert.Equal(before, price.ClientRectangle)
             Tap(setup.lstMain, price)
             Assert.True(WaitFor(Function() setup.InputPanel1.Enabled))
             Assert.Same(price, setup.lstMain.FocusedItem)
