@@ -48,9 +48,8 @@ Public Class frmMain
 
         Dim strText As String = strtemplate.Replace("{POS}", Pos)
         ' Each stop overwrites loc.kml in the chosen folder.
-        If Not WriteFile(IO.Path.Combine(txtFolder.Text, "loc.kml"), strText) Then
-            MsgBox("Could not write " & IO.Path.Combine(txtFolder.Text, "loc.kml"))
-        End If
+        Dim kmlFile As String = IO.Path.Combine(txtFolder.Text, "loc.kml")
+        If Not WriteFile(kmlFile, strText) Then MsgBox("Could not write " & kmlFile)
     End Sub
     Private Sub objGps_DeviceStateChanged(ByVal sender As Object, ByVal args As DeviceStateChangedEventArgs) Handles objGps.DeviceStateChanged
         MsgBox(args.DeviceState.FriendlyName)

@@ -43,15 +43,11 @@ Public Class FrmMainTests
     <Fact>
     Public Sub FixesMoveTheGaugeAndStopWritesTheirTriplesToLocKml()
         ' A device set to a decimal-comma language still writes decimal points.
-        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            StartGps(Track("47.5,8.25,410,12,0,2,30 30", ",8.3,411,40,0,2,30", "47.75,8.5,412.5,20,0,2,30"))
-            Assert.True(WaitFor(Function() form.UcGuage1.Speed = 20))
-            form.MenuItem4.PerformClick()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        InDecimalCommaCulture(Sub()
+                                  StartGps(Track("47.5,8.25,410,12,0,2,30 30", ",8.3,411,40,0,2,30", "47.75,8.5,412.5,20,0,2,30"))
+                                  Assert.True(WaitFor(Function() form.UcGuage1.Speed = 20))
+                                  form.MenuItem4.PerformClick()
+                              End Sub)
 
         Dim kml As String = IO.File.ReadAllText(IO.Path.Combine(folder, "loc.kml"))
         Assert.Contains("<coordinates>8.25,47.5,410 8.5,47.75,412.5 </coordinates>", kml)

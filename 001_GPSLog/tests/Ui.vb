@@ -48,6 +48,17 @@ Public Module Ui
         Return DirectCast(form.GetType().GetField("_" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), MenuItem)
     End Function
 
+    ''' <summary>Runs the action with the thread's culture set to a decimal-comma one (de-DE).</summary>
+    Public Sub InDecimalCommaCulture(ByVal action As Action)
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            action()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     Private Declare Function dup Lib "libc" (ByVal fd As Integer) As Integer
     Private Declare Function dup2 Lib "libc" (ByVal oldfd As Integer, ByVal newfd As Integer) As Integer
     Private Declare Function close Lib "libc" (ByVal fd As Integer) As Integer

@@ -89,15 +89,11 @@ Public Class DashboardTests
         Assert.Equal("10", Glob.MobileSettings.RecordPositionEvery)
 
         ' A device set to a decimal-comma language still writes decimal points.
-        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            Track(Enumerable.Range(10, 12).Select(Function(i) String.Format("47.{0},8.5,400,{0},0,1.5,30", i)))
-            Press(form.btnGPSStart)
-            Assert.True(WaitFor(Function() form.UcGuage1.Speed = 21 * 1.852))
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        InDecimalCommaCulture(Sub()
+                                  Track(Enumerable.Range(10, 12).Select(Function(i) String.Format("47.{0},8.5,400,{0},0,1.5,30", i)))
+                                  Press(form.btnGPSStart)
+                                  Assert.True(WaitFor(Function() form.UcGuage1.Speed = 21 * 1.852))
+                              End Sub)
 
         Dim kml As String = IO.File.ReadAllText(IO.Directory.GetFiles(chosen, "Test-*.kml").Single())
         Assert.Contains("<color>7f963eff</color>", kml)
