@@ -20,123 +20,123 @@ Partial Class Form1
    <System.Diagnostics.DebuggerStepThrough()> _
    Private Sub InitializeComponent()
       Me.mainMenu1 = New System.Windows.Forms.MainMenu
-      Me.C1 = New BribeRia.SenseSDK.SenseButtonControl
-      Me.C2 = New BribeRia.SenseSDK.SenseCheckboxControl
-      Me.C3 = New BribeRia.SenseSDK.SenseComboControl
-      Me.C4 = New BribeRia.SenseSDK.SenseHeaderControl
-      Me.C5 = New BribeRia.SenseSDK.SenseLabelControl
-      Me.C6 = New BribeRia.SenseSDK.SenseListControl
-      Me.C7 = New BribeRia.SenseSDK.SenseNumericControl
-      Me.C8 = New BribeRia.SenseSDK.SenseNumericFSControl
-      Me.C9 = New BribeRia.SenseSDK.SenseOnOffControl
-      Me.C10 = New BribeRia.SenseSDK.SenseTextboxControl
-      Me.C11 = New BribeRia.SenseSDK.SenseTrackbarControl
-      Me.C12 = New BribeRia.SenseSDK.SensePanelCheckboxItem
+      Me.SenseButtonControl1 = New BribeRia.SenseSDK.SenseButtonControl
+      Me.SenseCheckboxControl1 = New BribeRia.SenseSDK.SenseCheckboxControl
+      Me.SenseComboControl1 = New BribeRia.SenseSDK.SenseComboControl
+      Me.SenseHeaderControl1 = New BribeRia.SenseSDK.SenseHeaderControl
+      Me.SenseLabelControl1 = New BribeRia.SenseSDK.SenseLabelControl
+      Me.SenseListControl1 = New BribeRia.SenseSDK.SenseListControl
+      Me.SenseNumericControl1 = New BribeRia.SenseSDK.SenseNumericControl
+      Me.SenseNumericFSControl1 = New BribeRia.SenseSDK.SenseNumericFSControl
+      Me.SenseOnOffControl1 = New BribeRia.SenseSDK.SenseOnOffControl
+      Me.SenseTextboxControl1 = New BribeRia.SenseSDK.SenseTextboxControl
+      Me.SenseTrackbarControl1 = New BribeRia.SenseSDK.SenseTrackbarControl
+      Me.SensePanelCheckboxItem1 = New BribeRia.SenseSDK.SensePanelCheckboxItem
       Me.SuspendLayout()
       '
-      'C1
+      'SenseButtonControl1
       '
-      Me.C1.Location = New System.Drawing.Point(3, 214)
-      Me.C1.Name = "C1"
-      Me.C1.Size = New System.Drawing.Size(62, 28)
-      Me.C1.TabIndex = 0
+      Me.SenseButtonControl1.Location = New System.Drawing.Point(3, 214)
+      Me.SenseButtonControl1.Name = "SenseButtonControl1"
+      Me.SenseButtonControl1.Size = New System.Drawing.Size(62, 28)
+      Me.SenseButtonControl1.TabIndex = 0
       '
-      'C2
+      'SenseCheckboxControl1
       '
-      Me.C2.Location = New System.Drawing.Point(159, 197)
-      Me.C2.Name = "C2"
-      Me.C2.Size = New System.Drawing.Size(22, 19)
-      Me.C2.Status = BribeRia.SenseSDK.SenseCheckboxControl.ItemStatus.UncheckedOff
-      Me.C2.TabIndex = 1
+      Me.SenseCheckboxControl1.Location = New System.Drawing.Point(159, 197)
+      Me.SenseCheckboxControl1.Name = "SenseCheckboxControl1"
+      Me.SenseCheckboxControl1.Size = New System.Drawing.Size(22, 19)
+      Me.SenseCheckboxControl1.Status = BribeRia.SenseSDK.SenseCheckboxControl.ItemStatus.UncheckedOff
+      Me.SenseCheckboxControl1.TabIndex = 1
       '
-      'C3
+      'SenseComboControl1
       '
-      Me.C3.Location = New System.Drawing.Point(24, 163)
-      Me.C3.MaxDropdowns = 4
-      Me.C3.Name = "C3"
-      Me.C3.Size = New System.Drawing.Size(181, 28)
-      Me.C3.TabIndex = 2
+      Me.SenseComboControl1.Location = New System.Drawing.Point(24, 163)
+      Me.SenseComboControl1.MaxDropdowns = 4
+      Me.SenseComboControl1.Name = "SenseComboControl1"
+      Me.SenseComboControl1.Size = New System.Drawing.Size(181, 28)
+      Me.SenseComboControl1.TabIndex = 2
       '
-      'C4
+      'SenseHeaderControl1
       '
-      Me.C4.Dock = System.Windows.Forms.DockStyle.Top
-      Me.C4.Location = New System.Drawing.Point(0, 0)
-      Me.C4.Name = "C4"
-      Me.C4.Size = New System.Drawing.Size(240, 25)
-      Me.C4.TabIndex = 3
+      Me.SenseHeaderControl1.Dock = System.Windows.Forms.DockStyle.Top
+      Me.SenseHeaderControl1.Location = New System.Drawing.Point(0, 0)
+      Me.SenseHeaderControl1.Name = "SenseHeaderControl1"
+      Me.SenseHeaderControl1.Size = New System.Drawing.Size(240, 25)
+      Me.SenseHeaderControl1.TabIndex = 3
       '
-      'C5
+      'SenseLabelControl1
       '
-      Me.C5.Location = New System.Drawing.Point(3, 78)
-      Me.C5.Name = "C5"
-      Me.C5.Size = New System.Drawing.Size(138, 38)
-      Me.C5.TabIndex = 4
-      Me.C5.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+      Me.SenseLabelControl1.Location = New System.Drawing.Point(3, 78)
+      Me.SenseLabelControl1.Name = "SenseLabelControl1"
+      Me.SenseLabelControl1.Size = New System.Drawing.Size(138, 38)
+      Me.SenseLabelControl1.TabIndex = 4
+      Me.SenseLabelControl1.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
       '
-      'C6
+      'SenseListControl1
       '
-      Me.C6.FocusedItem = Nothing
-      Me.C6.IsSecondaryScrollType = False
-      Me.C6.Location = New System.Drawing.Point(24, 48)
-      Me.C6.Name = "C6"
-      Me.C6.ShowScrollIndicator = True
-      Me.C6.Size = New System.Drawing.Size(200, 106)
-      Me.C6.TabIndex = 5
-      Me.C6.TopIndex = 0
-      Me.C6.Velocity = 0.75!
+      Me.SenseListControl1.FocusedItem = Nothing
+      Me.SenseListControl1.IsSecondaryScrollType = False
+      Me.SenseListControl1.Location = New System.Drawing.Point(24, 48)
+      Me.SenseListControl1.Name = "SenseListControl1"
+      Me.SenseListControl1.ShowScrollIndicator = True
+      Me.SenseListControl1.Size = New System.Drawing.Size(200, 106)
+      Me.SenseListControl1.TabIndex = 5
+      Me.SenseListControl1.TopIndex = 0
+      Me.SenseListControl1.Velocity = 0.75!
       '
-      'C7
+      'SenseNumericControl1
       '
-      Me.C7.Location = New System.Drawing.Point(185, 222)
-      Me.C7.Maximum = 99
-      Me.C7.Minimum = 0
-      Me.C7.Name = "C7"
-      Me.C7.Size = New System.Drawing.Size(39, 35)
-      Me.C7.TabIndex = 6
-      Me.C7.Value = 0
+      Me.SenseNumericControl1.Location = New System.Drawing.Point(185, 222)
+      Me.SenseNumericControl1.Maximum = 99
+      Me.SenseNumericControl1.Minimum = 0
+      Me.SenseNumericControl1.Name = "SenseNumericControl1"
+      Me.SenseNumericControl1.Size = New System.Drawing.Size(39, 35)
+      Me.SenseNumericControl1.TabIndex = 6
+      Me.SenseNumericControl1.Value = 0
       '
-      'C8
+      'SenseNumericFSControl1
       '
-      Me.C8.Location = New System.Drawing.Point(71, 173)
-      Me.C8.Maximum = 99
-      Me.C8.Minimum = 0
-      Me.C8.Name = "C8"
-      Me.C8.Size = New System.Drawing.Size(93, 84)
-      Me.C8.TabIndex = 7
-      Me.C8.Value = 0
+      Me.SenseNumericFSControl1.Location = New System.Drawing.Point(71, 173)
+      Me.SenseNumericFSControl1.Maximum = 99
+      Me.SenseNumericFSControl1.Minimum = 0
+      Me.SenseNumericFSControl1.Name = "SenseNumericFSControl1"
+      Me.SenseNumericFSControl1.Size = New System.Drawing.Size(93, 84)
+      Me.SenseNumericFSControl1.TabIndex = 7
+      Me.SenseNumericFSControl1.Value = 0
       '
-      'C9
+      'SenseOnOffControl1
       '
-      Me.C9.Location = New System.Drawing.Point(176, 31)
-      Me.C9.Name = "C9"
-      Me.C9.Size = New System.Drawing.Size(48, 35)
-      Me.C9.Status = BribeRia.SenseSDK.SenseOnOffControl.ItemStatus.ToggleOff
-      Me.C9.TabIndex = 8
+      Me.SenseOnOffControl1.Location = New System.Drawing.Point(176, 31)
+      Me.SenseOnOffControl1.Name = "SenseOnOffControl1"
+      Me.SenseOnOffControl1.Size = New System.Drawing.Size(48, 35)
+      Me.SenseOnOffControl1.Status = BribeRia.SenseSDK.SenseOnOffControl.ItemStatus.ToggleOff
+      Me.SenseOnOffControl1.TabIndex = 8
       '
-      'C10
+      'SenseTextboxControl1
       '
-      Me.C10.AcceptsReturn = False
-      Me.C10.AcceptsTab = False
-      Me.C10.HideSelection = True
-      Me.C10.Location = New System.Drawing.Point(3, 190)
-      Me.C10.MaxLength = 32767
-      Me.C10.Multiline = False
-      Me.C10.Name = "C10"
-      Me.C10.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
-      Me.C10.ReadOnly = False
-      Me.C10.ScrollBars = System.Windows.Forms.ScrollBars.None
-      Me.C10.Size = New System.Drawing.Size(164, 26)
-      Me.C10.TabIndex = 9
-      Me.C10.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
-      Me.C10.WordWrap = False
+      Me.SenseTextboxControl1.AcceptsReturn = False
+      Me.SenseTextboxControl1.AcceptsTab = False
+      Me.SenseTextboxControl1.HideSelection = True
+      Me.SenseTextboxControl1.Location = New System.Drawing.Point(3, 190)
+      Me.SenseTextboxControl1.MaxLength = 32767
+      Me.SenseTextboxControl1.Multiline = False
+      Me.SenseTextboxControl1.Name = "SenseTextboxControl1"
+      Me.SenseTextboxControl1.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
+      Me.SenseTextboxControl1.ReadOnly = False
+      Me.SenseTextboxControl1.ScrollBars = System.Windows.Forms.ScrollBars.None
+      Me.SenseTextboxControl1.Size = New System.Drawing.Size(164, 26)
+      Me.SenseTextboxControl1.TabIndex = 9
+      Me.SenseTextboxControl1.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+      Me.SenseTextboxControl1.WordWrap = False
       '
-      'C11
+      'SenseTrackbarControl1
       '
-      Me.C11.Location = New System.Drawing.Point(0, 30)
-      Me.C11.Name = "C11"
-      Me.C11.Size = New System.Drawing.Size(181, 16)
-      Me.C11.TabIndex = 10
-      Me.C11.Value = 0
+      Me.SenseTrackbarControl1.Location = New System.Drawing.Point(0, 30)
+      Me.SenseTrackbarControl1.Name = "SenseTrackbarControl1"
+      Me.SenseTrackbarControl1.Size = New System.Drawing.Size(181, 16)
+      Me.SenseTrackbarControl1.TabIndex = 10
+      Me.SenseTrackbarControl1.Value = 0
       '
       'Form1
       '
@@ -144,17 +144,17 @@ Partial Class Form1
       Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
       Me.AutoScroll = True
       Me.ClientSize = New System.Drawing.Size(240, 268)
-      Me.Controls.Add(Me.C1)
-      Me.Controls.Add(Me.C2)
-      Me.Controls.Add(Me.C3)
-      Me.Controls.Add(Me.C4)
-      Me.Controls.Add(Me.C5)
-      Me.Controls.Add(Me.C6)
-      Me.Controls.Add(Me.C7)
-      Me.Controls.Add(Me.C8)
-      Me.Controls.Add(Me.C9)
-      Me.Controls.Add(Me.C10)
-      Me.Controls.Add(Me.C11)
+      Me.Controls.Add(Me.SenseButtonControl1)
+      Me.Controls.Add(Me.SenseCheckboxControl1)
+      Me.Controls.Add(Me.SenseComboControl1)
+      Me.Controls.Add(Me.SenseHeaderControl1)
+      Me.Controls.Add(Me.SenseLabelControl1)
+      Me.Controls.Add(Me.SenseListControl1)
+      Me.Controls.Add(Me.SenseNumericControl1)
+      Me.Controls.Add(Me.SenseNumericFSControl1)
+      Me.Controls.Add(Me.SenseOnOffControl1)
+      Me.Controls.Add(Me.SenseTextboxControl1)
+      Me.Controls.Add(Me.SenseTrackbarControl1)
       Me.Menu = Me.mainMenu1
       Me.Name = "Form1"
       Me.Text = "Form1"
@@ -162,16 +162,16 @@ Partial Class Form1
 
    End Sub
    Private mainMenu1 As System.Windows.Forms.MainMenu
-   Friend WithEvents C1 As BribeRia.SenseSDK.SenseButtonControl
-   Friend WithEvents C2 As BribeRia.SenseSDK.SenseCheckboxControl
-   Friend WithEvents C3 As BribeRia.SenseSDK.SenseComboControl
-   Friend WithEvents C4 As BribeRia.SenseSDK.SenseHeaderControl
-   Friend WithEvents C5 As BribeRia.SenseSDK.SenseLabelControl
-   Friend WithEvents C6 As BribeRia.SenseSDK.SenseListControl
-   Friend WithEvents C7 As BribeRia.SenseSDK.SenseNumericControl
-   Friend WithEvents C8 As BribeRia.SenseSDK.SenseNumericFSControl
-   Friend WithEvents C9 As BribeRia.SenseSDK.SenseOnOffControl
-   Friend WithEvents C10 As BribeRia.SenseSDK.SenseTextboxControl
-   Friend WithEvents C11 As BribeRia.SenseSDK.SenseTrackbarControl
-   Friend WithEvents C12 As BribeRia.SenseSDK.SensePanelCheckboxItem
+   Friend WithEvents SenseButtonControl1 As BribeRia.SenseSDK.SenseButtonControl
+   Friend WithEvents SenseCheckboxControl1 As BribeRia.SenseSDK.SenseCheckboxControl
+   Friend WithEvents SenseComboControl1 As BribeRia.SenseSDK.SenseComboControl
+   Friend WithEvents SenseHeaderControl1 As BribeRia.SenseSDK.SenseHeaderControl
+   Friend WithEvents SenseLabelControl1 As BribeRia.SenseSDK.SenseLabelControl
+   Friend WithEvents SenseListControl1 As BribeRia.SenseSDK.SenseListControl
+   Friend WithEvents SenseNumericControl1 As BribeRia.SenseSDK.SenseNumericControl
+   Friend WithEvents SenseNumericFSControl1 As BribeRia.SenseSDK.SenseNumericFSControl
+   Friend WithEvents SenseOnOffControl1 As BribeRia.SenseSDK.SenseOnOffControl
+   Friend WithEvents SenseTextboxControl1 As BribeRia.SenseSDK.SenseTextboxControl
+   Friend WithEvents SenseTrackbarControl1 As BribeRia.SenseSDK.SenseTrackbarControl
+   Friend WithEvents SensePanelCheckboxItem1 As BribeRia.SenseSDK.SensePanelCheckboxItem
 End Class

@@ -85,8 +85,8 @@ Public Class ScreenTests
         Using designer As New Form1
             designer.Show()
             Assert.Equal(11, designer.Controls.Cast(Of Control)().Select(Function(c) c.GetType()).Distinct().Count())
-            Assert.Equal(SenseOnOffControl.ItemStatus.ToggleOff, designer.C9.Status)
-            Assert.Equal(SenseCheckboxControl.ItemStatus.UncheckedOff, designer.C2.Status)
+            Assert.Equal(SenseOnOffControl.ItemStatus.ToggleOff, designer.SenseOnOffControl1.Status)
+            Assert.Equal(SenseCheckboxControl.ItemStatus.UncheckedOff, designer.SenseCheckboxControl1.Status)
         End Using
     End Sub
 
