@@ -25,7 +25,7 @@ Partial Class frmSetup
         Me.btnSave = New System.Windows.Forms.MenuItem
         Me.btnBack = New System.Windows.Forms.MenuItem
         Me.lstMain = New BribeRia.SenseSDK.SenseListControl
-        Me.C4 = New BribeRia.SenseSDK.SenseHeaderControl
+        Me.sHeader = New BribeRia.SenseSDK.SenseHeaderControl
         Me.InputPanel1 = New Microsoft.WindowsCE.Forms.InputPanel(Me.components)
         Me.SuspendLayout()
         '
@@ -55,14 +55,14 @@ Partial Class frmSetup
         Me.lstMain.TopIndex = 0
         Me.lstMain.Velocity = 0.75!
         '
-        'C4
+        'sHeader
         '
-        Me.C4.Dock = System.Windows.Forms.DockStyle.Top
-        Me.C4.Location = New System.Drawing.Point(0, 0)
-        Me.C4.Name = "C4"
-        Me.C4.Size = New System.Drawing.Size(240, 25)
-        Me.C4.TabIndex = 7
-        Me.C4.Text = "YAGPS Settings"
+        Me.sHeader.Dock = System.Windows.Forms.DockStyle.Top
+        Me.sHeader.Location = New System.Drawing.Point(0, 0)
+        Me.sHeader.Name = "sHeader"
+        Me.sHeader.Size = New System.Drawing.Size(240, 25)
+        Me.sHeader.TabIndex = 7
+        Me.sHeader.Text = "YAGPS Settings"
         '
         'frmSetup
         '
@@ -71,7 +71,7 @@ Partial Class frmSetup
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(240, 294)
         Me.Controls.Add(Me.lstMain)
-        Me.Controls.Add(Me.C4)
+        Me.Controls.Add(Me.sHeader)
         Me.Location = New System.Drawing.Point(0, 0)
         Me.Menu = Me.mainMenu1
         Me.Name = "frmSetup"
@@ -82,7 +82,7 @@ Partial Class frmSetup
     End Sub
 
     Friend WithEvents lstMain As BribeRia.SenseSDK.SenseListControl
-    Friend WithEvents C4 As BribeRia.SenseSDK.SenseHeaderControl
+    Friend WithEvents sHeader As BribeRia.SenseSDK.SenseHeaderControl
     Friend WithEvents btnSave As System.Windows.Forms.MenuItem
     Friend WithEvents btnBack As System.Windows.Forms.MenuItem
     Friend WithEvents InputPanel1 As Microsoft.WindowsCE.Forms.InputPanel

@@ -24,7 +24,7 @@ Partial Class frmTracking
         Me.mainMenu1 = New System.Windows.Forms.MainMenu
         Me.mnStartTracking = New System.Windows.Forms.MenuItem
         Me.mnBack = New System.Windows.Forms.MenuItem
-        Me.C4 = New BribeRia.SenseSDK.SenseHeaderControl
+        Me.sHeader = New BribeRia.SenseSDK.SenseHeaderControl
         Me.lstMain = New BribeRia.SenseSDK.SenseListControl
         Me.InputPanel1 = New Microsoft.WindowsCE.Forms.InputPanel(Me.components)
         Me.SuspendLayout()
@@ -42,14 +42,14 @@ Partial Class frmTracking
         '
         Me.mnBack.Text = "Back"
         '
-        'C4
+        'sHeader
         '
-        Me.C4.Dock = System.Windows.Forms.DockStyle.Top
-        Me.C4.Location = New System.Drawing.Point(0, 0)
-        Me.C4.Name = "C4"
-        Me.C4.Size = New System.Drawing.Size(240, 25)
-        Me.C4.TabIndex = 4
-        Me.C4.Text = "Trip Tracking"
+        Me.sHeader.Dock = System.Windows.Forms.DockStyle.Top
+        Me.sHeader.Location = New System.Drawing.Point(0, 0)
+        Me.sHeader.Name = "sHeader"
+        Me.sHeader.Size = New System.Drawing.Size(240, 25)
+        Me.sHeader.TabIndex = 4
+        Me.sHeader.Text = "Trip Tracking"
         '
         'lstMain
         '
@@ -71,7 +71,7 @@ Partial Class frmTracking
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(240, 294)
         Me.Controls.Add(Me.lstMain)
-        Me.Controls.Add(Me.C4)
+        Me.Controls.Add(Me.sHeader)
         Me.Location = New System.Drawing.Point(0, 0)
         Me.Menu = Me.mainMenu1
         Me.Name = "frmTracking"
@@ -80,7 +80,7 @@ Partial Class frmTracking
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents C4 As BribeRia.SenseSDK.SenseHeaderControl
+    Friend WithEvents sHeader As BribeRia.SenseSDK.SenseHeaderControl
     Friend WithEvents lstMain As BribeRia.SenseSDK.SenseListControl
     Friend WithEvents mnStartTracking As System.Windows.Forms.MenuItem
     Friend WithEvents mnBack As System.Windows.Forms.MenuItem
