@@ -56,9 +56,9 @@ Public Class clsPosition
                 ' GpsPosition.Speed is in knots: 10 knots gives 18.52 km/h here, or 11.51 mph on
                 ' the other branch.
                 If _MobileSettings.Unit = enUnit.Metric Then
-                    Speed = GPSPosition.Speed * _MobileSettings.KNOCK_TO_METRIC
+                    Speed = GPSPosition.Speed * _MobileSettings.KNOT_TO_METRIC
                 Else
-                    Speed = GPSPosition.Speed * _MobileSettings.KNOCK_TO_MILE
+                    Speed = GPSPosition.Speed * _MobileSettings.KNOT_TO_MILE
                 End If
             End If
 
