@@ -26,8 +26,6 @@ Public Class clsAlertManager
     Private Sub PlaySound(ByVal SoundFile)
         Try
             Dim AppPath As String
-            AppPath = SoundFile
-
             AppPath = IO.Path.Combine(Glob.MobileSettings.AppPath, "Sounds")
             AppPath = IO.Path.Combine(AppPath, Glob.MobileSettings.SoundLanguage)
             ' The file name is prefixed with the first letter of SoundLanguage, so "1.wav" is

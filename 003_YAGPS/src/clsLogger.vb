@@ -96,8 +96,7 @@ Public Class clsLogger
         Try
             ' KML coordinate tuples are longitude,latitude,altitude, with decimal points whatever
             ' the device's language. The trailing space separates the tuples as text is appended.
-            Dim CoordStr1 As String = "{0},{1},{2} "
-            Dim CoordStr As String = String.Format(Globalization.CultureInfo.InvariantCulture, CoordStr1, Position.Longitude, Position.Latitude, Position.EllipsoidAltitude)
+            Dim CoordStr As String = String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2} ", Position.Longitude, Position.Latitude, Position.EllipsoidAltitude)
             SetNodeText("//kml/Document/Placemark/LineString/coordinates", CoordStr, True)
             ' The whole document is rewritten on each fix, so every save grows with the track
             ' length.
